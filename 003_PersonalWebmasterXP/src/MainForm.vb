@@ -1,0 +1,68 @@
+Option Strict Off
+Option Explicit On 
+
+Imports WilsonXmlDbClient
+Imports vbWindowsUI
+Imports System.Drawing.Imaging
+Imports System.Drawing.Drawing2D
+Imports System.ComponentModel.Design
+Imports System.ComponentModel.Design.Serialization
+Imports System.CodeDom
+Imports System.Windows.Forms.Design
+Imports System.Windows.Forms
+Imports SmartLibrary
+Imports SteepValley.Windows.Forms.ThemedControls
+Imports SteepValley.Windows.Forms
+
+Partial Public Class MainForm
+    Inherits System.Windows.Forms.Form
+    ''' <summary>
+    ''' WithEvents binds these links to any method whose Handles clause names them. Assigning
+    ''' another control to one of these fields moves those handlers to the new instance and detaches
+    ''' them from the old one.
+    ''' </summary>
+    Friend WithEvents lnkHomeContents As SteepValley.Windows.Forms.XPLinkedLabelIcon
+    Friend WithEvents lnkServiceContents As SteepValley.Windows.Forms.XPLinkedLabelIcon
+    Friend WithEvents lnkServiceView As SteepValley.Windows.Forms.XPLinkedLabelIcon
+    Friend WithEvents lnkContactView As SteepValley.Windows.Forms.XPLinkedLabelIcon
+    Friend WithEvents lnkAboutImage As SteepValley.Windows.Forms.XPLinkedLabelIcon
+    Friend WithEvents lnkAboutContents As SteepValley.Windows.Forms.XPLinkedLabelIcon
+    Friend WithEvents lnkAboutView As SteepValley.Windows.Forms.XPLinkedLabelIcon
+    Friend WithEvents lnkServiceImage As SteepValley.Windows.Forms.XPLinkedLabelIcon
+    Friend WithEvents lnkGuestBookContents As SteepValley.Windows.Forms.XPLinkedLabelIcon
+    Friend WithEvents lnkGuestBookView As SteepValley.Windows.Forms.XPLinkedLabelIcon
+    Friend WithEvents lnkContactContents As SteepValley.Windows.Forms.XPLinkedLabelIcon
+    Friend WithEvents XpTaskBoxAboutUs As SteepValley.Windows.Forms.ThemedControls.XPTaskBox
+    Friend WithEvents xpTaskBoxAppParameters As SteepValley.Windows.Forms.ThemedControls.XPTaskBoxSpecial
+    ''' <summary>
+    ''' Friend exposes these menu items to all code in this assembly, so renaming one also means
+    ''' updating any uses outside this form.
+    ''' </summary>
+    Friend WithEvents mnuTemplate As System.Windows.Forms.MenuItem
+    ''' <summary>
+    ''' ToolBarButton raises no Click event of its own. The owning ToolBar's ButtonClick event
+    ''' reports the pressed button, so handlers identify it by comparing e.Button with these fields.
+    ''' </summary>
+    Friend WithEvents tlbNext As System.Windows.Forms.ToolBarButton
+    Friend WithEvents ImageList1 As System.Windows.Forms.ImageList
+    Friend WithEvents tlbPrevious As System.Windows.Forms.ToolBarButton
+    Friend WithEvents mnuWizard As System.Windows.Forms.MenuItem
+    Friend WithEvents mnuContents As System.Windows.Forms.MenuItem
+    Friend WithEvents MenuItem3 As System.Windows.Forms.MenuItem
+    Friend WithEvents mnuSelectLang As System.Windows.Forms.MenuItem
+    Friend WithEvents mnuGerman As System.Windows.Forms.MenuItem
+    Friend WithEvents mnuEnglish As System.Windows.Forms.MenuItem
+    Friend WithEvents MenuItem1 As System.Windows.Forms.MenuItem
+    Friend WithEvents XpTaskBoxUpload As SteepValley.Windows.Forms.ThemedControls.XPTaskBoxSpecial
+    Friend WithEvents mnuPageSelection As System.Windows.Forms.MenuItem
+    Friend WithEvents tlbSaveContents As System.Windows.Forms.ToolBarButton
+    Friend WithEvents tblMyPages As System.Windows.Forms.ToolBarButton
+    Friend WithEvents tblTemplateSelection As System.Windows.Forms.ToolBarButton
+    Friend WithEvents tblDownloadMore As System.Windows.Forms.ToolBarButton
+    Friend WithEvents tblHelp As System.Windows.Forms.ToolBarButton
+    Friend WithEvents tblAboutMelreTra As System.Windows.Forms.ToolBarButton
+    Friend WithEvents mnuHelp As System.Windows.Forms.MenuItem
+    Friend WithEvents mnuSubHelp As System.Windows.Forms.MenuItem
+    Friend WithEvents mnuAboutMelreTra As System.Windows.Forms.MenuItem
+
+End Class

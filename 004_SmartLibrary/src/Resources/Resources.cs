@@ -1,0 +1,9 @@
+namespace SmartLibrary.Resources
+{
+  /// <summary>
+  /// Empty placeholder class in the Resources namespace.
+  /// </summary>
+  class Resources
+  {
+  }
+}
