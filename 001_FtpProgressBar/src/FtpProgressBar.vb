@@ -26,7 +26,7 @@ Partial Public Class FtpProgressBar
 
             Connect = True
         Catch FtpError As FTPException
-            MsgBox(FtpError, MsgBoxStyle.Critical)
+            MsgBox(FtpError.Message, MsgBoxStyle.Critical)
             Connect = False
         End Try
     End Function
@@ -179,8 +179,8 @@ Partial Public Class FtpProgressBar
     End Function
     Function Upload(ByVal localFile As String, ByVal RemoteDir As String) As Boolean
         Try
-            ' The remote file keeps the local file name, taken after the last backslash.
-            Dim EndResult() As String = localFile.Split("\")
+            ' The remote file keeps the local file name, taken after the last backslash or slash.
+            Dim EndResult() As String = localFile.Split("\"c, "/"c)
 
             Dim UploadedFile As String = EndResult(EndResult.Length - 1)
             Dim CurdirFolder As String() = ftp.Dir(RemoteDir)
