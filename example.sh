@@ -16,5 +16,7 @@ case "$1" in
     echo "uploaded into $root:"; find "$root" | head -20 ;;
   002)
     mono 002_ZENRIVANOnlineImageOptimizer/example/bin/Debug/ImageOptimizerExample.exe "${2:-$PWD/optimized}" $3 ;;
+  004)
+    gui 004_SmartLibrary/example/bin/Debug/SmartLibraryExample.exe "$PWD/004_SmartLibrary/example" ;;
   *) echo "usage: bash example.sh 001|002|004" >&2; exit 1 ;;
 esac

@@ -51,6 +51,27 @@ namespace SmartLibrary
 		#endregion "VARIABLES"
 
 		#region "DISPOSE & INITIALIZE"
+		public LTNotificationBox(System.ComponentModel.IContainer container) : this()
+		{
+			container.Add(this);
+		}
+
+		/// <summary>
+		/// Applies the defaults the properties' attributes state.
+		/// </summary>
+		public LTNotificationBox()
+		{
+			InitializeComponent();
+			ixFade = true;
+			ixRememberLocation = true;
+			ixVisibleFor = 5000;
+			ixActiveLinkColor = Color.Red;
+			ixLinkColor = Color.Blue;
+			ixVisitedLinkColor = Color.Purple;
+			ixForeColor = SystemColors.MenuText;
+			ixTextAlign = ContentAlignment.MiddleCenter;
+		}
+
 		protected override void Dispose( bool disposing )
 		{
 			if( disposing )

@@ -315,7 +315,7 @@ namespace SmartLibrary.Collections
 			if( !List.Contains( ioValue ) )
 			{
 				//throw an exception if it doesn't exist
-				Exception loException = new Exception( "MoveUp Error: The item is not found in the collection." );
+				Exception loException = new Exception( "MoveDown Error: The item is not found in the collection." );
 				// If the value occurs more than once, IndexOf finds the first occurrence, and only
 				// that one is moved.
 				throw( loException );

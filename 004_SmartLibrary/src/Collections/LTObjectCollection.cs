@@ -314,7 +314,7 @@ namespace SmartLibrary.Collections
 			if( !List.Contains( ioValue ) )
 			{
 				//throw an exception if it doesn't exist
-				Exception loException = new Exception( "MoveUp Error: The item is not found in the collection." );
+				Exception loException = new Exception( "MoveDown Error: The item is not found in the collection." );
 				// When the value is present more than once, only the first occurrence is moved.
 				throw( loException );
 			}

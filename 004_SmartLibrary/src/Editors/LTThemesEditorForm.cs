@@ -626,7 +626,7 @@ namespace SmartLibrary.Editors
 								lImageIndex = 5;
 							}
 							// create, specify and add the item to the list.
-							ListViewItem lListItem = new ListViewItem(new String[]{"", ixThemes[i].Name}, lImageIndex);
+							ListViewItem lListItem = new ListViewItem(new String[]{"", ((LTIObject)ixThemes[i]).Name}, lImageIndex);
 							ListViewThemes.Items.Add(lListItem);
 						}
 							
@@ -786,12 +786,12 @@ namespace SmartLibrary.Editors
 						for(int i = 0; i < lThemes.Count; i++)
 						{
 							// check if one of the themes to be imported already existe with the same name
-							if(ixThemes[lThemes[i].Name] != null)
+							if(ixThemes[((LTIObject)lThemes[i]).Name] != null)
 							{
-								lWarningMessage += "[OLD NAME: " + lThemes[i].Name;
+								lWarningMessage += "[OLD NAME: " + ((LTIObject)lThemes[i]).Name;
 								// Change the name to avoid, shortcomets.
-								lThemes[i].Name = lThemes[i].Name + lRandom.NextDouble();
-								lWarningMessage += "  NEW NAME: " + lThemes[i].Name + "]  ";
+								((LTIObject)lThemes[i]).Name = ((LTIObject)lThemes[i]).Name + lRandom.NextDouble();
+								lWarningMessage += "  NEW NAME: " + ((LTIObject)lThemes[i]).Name + "]  ";
 							}
 
 							// add the themes to the collection.
@@ -807,7 +807,7 @@ namespace SmartLibrary.Editors
 								lImageIndex = 5;
 							}
 							// create, specify and add the item to the list.
-							ListViewItem lListItem = new ListViewItem(new String[]{"", lThemes[i].Name}, lImageIndex);
+							ListViewItem lListItem = new ListViewItem(new String[]{"", ((LTIObject)lThemes[i]).Name}, lImageIndex);
 							ListViewThemes.Items.Add(lListItem);
 						}
 						
@@ -1074,7 +1074,7 @@ namespace SmartLibrary.Editors
 				{
 					for(int i = 0; i < ixThemes.Count; i++)
 					{
-						if(lNewName == ixThemes[i].Name)
+						if(lNewName == ((LTIObject)ixThemes[i]).Name)
 						{
 							lVerifier++;
 						}

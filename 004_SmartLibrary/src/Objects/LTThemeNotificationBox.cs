@@ -88,7 +88,7 @@ namespace SmartLibrary.Objects
     {
       // Ties this theme to LTNotificationBox; always returns that type regardless of instance
       // state.
-      get { return typeof(Objects.LTNotificationBox); }
+      get { return typeof(SmartLibrary.LTNotificationBox); }
     }
     #endregion
 
