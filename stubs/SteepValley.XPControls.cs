@@ -27,7 +27,7 @@ namespace SteepValley.Windows.Forms
 
     public class XPOutlookPane : BasePane { }
 
-    /// <summary>A link label with an icon in front of its text.</summary>
+    /// <summary>A link label with an icon at its left (Mono's LinkLabel draws text only when aligned left).</summary>
     public class XPLinkedLabelIcon : LinkLabel
     {
         private Icon icon;
@@ -35,7 +35,6 @@ namespace SteepValley.Windows.Forms
         public XPLinkedLabelIcon()
         {
             ImageAlign = ContentAlignment.MiddleLeft;
-            TextAlign = ContentAlignment.MiddleRight;
         }
 
         public Icon Icon

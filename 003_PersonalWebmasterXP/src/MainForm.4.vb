@@ -296,7 +296,7 @@ Partial Public Class MainForm
             myds.SaveXml()
 
         ElseIf e.Button.Tag = "MyPages" Then
-            Dim mypagesfrm As New MyPages()
+            Dim mypagesfrm As New SelectedPages(Me)
             mypagesfrm.ShowDialog()
             SetSelectedPages()
             UpdateSideMenu()
@@ -623,7 +623,7 @@ Partial Public Class MainForm
     End Sub
 
     Private Sub mnuPageSelection_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles mnuPageSelection.Click
-        Dim mypagesfrm As New MyPages()
+        Dim mypagesfrm As New SelectedPages(Me)
         mypagesfrm.ShowDialog()
         SetSelectedPages()
         UpdateSideMenu()

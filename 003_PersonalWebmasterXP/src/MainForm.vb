@@ -16,6 +16,60 @@ Imports SteepValley.Windows.Forms
 
 Partial Public Class MainForm
     Inherits System.Windows.Forms.Form
+
+    Private components As System.ComponentModel.IContainer
+    Friend WithEvents MainMenu1 As System.Windows.Forms.MainMenu
+    Friend WithEvents XpOutlookPane1 As SteepValley.Windows.Forms.XPOutlookPane
+    Friend WithEvents Splitter1 As System.Windows.Forms.Splitter
+
+    Public Sub New()
+        MyBase.New()
+        InitializeComponent()
+
+        myds = MyXmlClass.CreatInstance()
+        toolTipText = New ToolTip(components)
+        clientController = New ClientMessageController()
+        imagePageCtl = New ctlPageImage()
+        logoObj = New logo()
+        uploadBar = New Upload()
+
+        ' The language follows the user's UI culture unless it was chosen already.
+        If CultureID Is Nothing Then
+            If System.Globalization.CultureInfo.CurrentUICulture.Name.StartsWith("de") Then
+                CultureID = "de"
+            Else
+                CultureID = "en"
+            End If
+        End If
+
+        ' Handlers that have no Handles clause.
+        AddHandler Me.Load, AddressOf MainForm_Load
+        AddHandler Me.Closing, AddressOf MainForm_Closing
+        AddHandler Me.Closed, AddressOf MainForm_Closed
+        AddHandler ToolBar1.ButtonClick, AddressOf ToolBar1_ButtonClick
+        AddHandler mnuSaveContents.Click, AddressOf mnuSaveContents_Click
+        AddHandler mnuSaveContents.MeasureItem, AddressOf mnuSaveContents_MeasureItem
+        AddHandler mnuSaveContents.DrawItem, AddressOf mnuSaveContents_DrawItem
+        AddHandler mnuAppearance.MeasureItem, AddressOf mnuAppearance_MeasureItem
+        AddHandler mnuAppearance.DrawItem, AddressOf mnuAppearance_DrawItem
+        AddHandler mnuNormalAppearance.Click, AddressOf mnuAppearance_Click
+        AddHandler mnuNormalAppearance.MeasureItem, AddressOf mnuNormalAppearance_MeasureItem
+        AddHandler mnuNormalAppearance.DrawItem, AddressOf mnuNormalAppearance_DrawItem
+        AddHandler mnuHotStead.Click, AddressOf mnuAppearance_Click
+        AddHandler mnuHotStead.MeasureItem, AddressOf mnuHotStead_MeasureItem
+        AddHandler mnuHotStead.DrawItem, AddressOf mnuHotStead_DrawItem
+        AddHandler mnuMetalic.Click, AddressOf mnuAppearance_Click
+        AddHandler mnuMetalic.MeasureItem, AddressOf mnuMetalic_MeasureItem
+        AddHandler mnuMetalic.DrawItem, AddressOf mnuMetalic_DrawItem
+        AddHandler mnuUntheamed.Click, AddressOf mnuAppearance_Click
+        AddHandler mnuUntheamed.MeasureItem, AddressOf mnuUntheamed_MeasureItem
+        AddHandler mnuUntheamed.DrawItem, AddressOf mnuUntheamed_DrawItem
+        AddHandler XpTaskBoxGallery.Expanded, AddressOf xpTaskBoxGallery_Expanded
+        AddHandler lnkHomeView.Click, AddressOf lnkHomeView_Click
+        AddHandler lnkHomeView.LinkClicked, AddressOf lnkHomeView_Click
+        AddHandler lnkHomeImage.Click, AddressOf lnkHomeImage_Click
+        AddHandler lnkHomeImage.LinkClicked, AddressOf lnkHomeImage_Click
+    End Sub
     ''' <summary>
     ''' WithEvents binds these links to any method whose Handles clause names them. Assigning
     ''' another control to one of these fields moves those handlers to the new instance and detaches

@@ -25,10 +25,9 @@ Public Class MyXmlClass
     End Function
 
     Public Function LoadXml()
-        ' Windows paths ignore case, so this is the same file.xml that TblPages opens. When the
-        ' file is missing the dataset stays empty.
-        If (System.IO.File.Exists(Application.StartupPath & "\data\xml\file.xml")) Then
-            DB.ReadXml(Application.StartupPath & "\data\xml\file.xml")
+        ' The same file.xml that TblPages opens. When the file is missing the dataset stays empty.
+        If (System.IO.File.Exists(Application.StartupPath & "\Data\XML\file.xml")) Then
+            DB.ReadXml(Application.StartupPath & "\Data\XML\file.xml")
         End If
         ' Runs after ReadXml so new IDs start above the loaded ones.
         AutoIncrementAlbum()
@@ -39,7 +38,7 @@ Public Class MyXmlClass
 
         ' Marks every row unchanged before the current rows overwrite file.xml.
         DB.AcceptChanges()
-        DB.WriteXml(Application.StartupPath & "\data\xml\file.xml")
+        DB.WriteXml(Application.StartupPath & "\Data\XML\file.xml")
     End Function
     Public Sub UpdatePageStatus(ByVal name As String, ByVal tag As String)
         Dim I As Integer

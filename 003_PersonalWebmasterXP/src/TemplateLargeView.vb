@@ -185,7 +185,7 @@ Public Class TemplateLargeView
 
     Private Sub TemplateLargeView_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Load
         ' Image.FromFile keeps the file open for as long as the image lives.
-        pbxTemplate.Image = System.Drawing.Image.FromFile(templatePath)
+        pbxTemplate.Image = System.Drawing.Image.FromFile(templatePath.Replace("\"c, IO.Path.DirectorySeparatorChar))
         UpdateTheme()
         UpdateCaptions()
     End Sub

@@ -62,7 +62,7 @@ Public Class frmTemplateSelection
         For Each z In categories
             ' The last path segment is the folder name, e.g. "...\images\templates\Sports" gives
             ' "Sports".
-            x = z.Split(New Char() {"\"c})
+            x = z.Split(New Char() {"\"c, "/"c})
             lvi = New SteepValley.Windows.Forms.XPListViewItem
             Dim cat As String = x(x.Length - 1)
             If MainForm.CultureID = "de" Then

@@ -1,4 +1,4 @@
-Partial Public Class Userregfrm
+Partial Public Class RegistrationForm
 
     Public Sub New()
         ' Field initializers below run here, after MyBase.New and before InitializeComponent.
@@ -16,7 +16,7 @@ Partial Public Class Userregfrm
 
     End Sub
 
-    Private Sub Userregfrm_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
+    Private Sub RegistrationForm_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
 
     End Sub
 

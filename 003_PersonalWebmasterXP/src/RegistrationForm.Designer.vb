@@ -1,4 +1,4 @@
-Partial Public Class Userregfrm
+Partial Public Class RegistrationForm
     Inherits System.Windows.Forms.Form
 
     Protected Overloads Overrides Sub Dispose(ByVal disposing As Boolean)
@@ -168,7 +168,7 @@ Partial Public Class Userregfrm
         Me.Button2.TabIndex = 21
         Me.Button2.Text = "Register User"
         '
-        'Userregfrm
+        'RegistrationForm
         '
         Me.AutoScaleBaseSize = New System.Drawing.Size(6, 14)
         Me.ClientSize = New System.Drawing.Size(512, 229)
@@ -187,7 +187,7 @@ Partial Public Class Userregfrm
         Me.Controls.Add(Me.servertxt)
         Me.Controls.Add(Me.Label1)
         Me.Font = New System.Drawing.Font("Verdana", 8.25!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
-        Me.Name = "Userregfrm"
+        Me.Name = "RegistrationForm"
         Me.Text = "Form1"
         Me.ResumeLayout(False)
 
