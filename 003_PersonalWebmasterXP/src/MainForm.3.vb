@@ -240,11 +240,12 @@ Partial Public Class MainForm
 #Region " Others"
 
     ''' <summary>
-    ''' Runs on the Expanded event of AboutUs and AppParameters, despite its name. Those two events
-    ''' also reach lnkAbouUSView_Click and xpTaskBoxAppParameters_Expanded, so expanding either box
-    ''' both collapses the others and swaps the pane content.
+    ''' Runs on the Expanded event of every box, despite its name, so one box is open at a time and
+    ''' Next and Previous can move on. The AboutUs and AppParameters events also reach
+    ''' lnkAbouUSView_Click and xpTaskBoxAppParameters_Expanded, so expanding either box both
+    ''' collapses the others and swaps the pane content.
     ''' </summary>
-    Private Sub XpTaskBox_Collapsed(ByVal sender As Object, ByVal e As System.EventArgs) Handles XpTaskBoxAboutUs.Expanded, xpTaskBoxAppParameters.Expanded
+    Private Sub XpTaskBox_Collapsed(ByVal sender As Object, ByVal e As System.EventArgs) Handles XpTaskBoxAboutUs.Expanded, xpTaskBoxAppParameters.Expanded, XpTaskBoxHome.Expanded, XpTaskBoxServices.Expanded, XpTaskBoxContactUS.Expanded, XpTaskBoxGuestBook.Expanded, XpTaskBoxGallery.Expanded, XpTaskBoxUpload.Expanded
         Dim taskbox As ThemedControls.XPTaskBox = CType(sender, ThemedControls.XPTaskBox)
 
         CollapseExceptSelectedBox(taskbox)

@@ -88,8 +88,11 @@ Public Class frmTemplateSelection
         System.GC.Collect()
     End Sub
 
+    ''' <summary>
+    ''' The form is not disposed here: under Mono a modal loop whose form has lost its handle waits
+    ''' for the application to quit, so ShowDialog would never return.
+    ''' </summary>
     Private Sub frmTemplateSelection_Closed(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Closed
-        Me.Dispose()
         System.GC.Collect()
     End Sub
     ''' <summary>

@@ -1,0 +1,108 @@
+Imports System.Reflection
+Imports SteepValley.Windows.Forms.ThemedControls
+
+''' <summary>
+''' Starts the program as its own start does, on a fresh copy of the shipped data, and answers the
+''' dialogs it opens.
+''' </summary>
+Public Module Program
+    Public ReadOnly Property DataFile() As String
+        Get
+            Return Path.Combine(Application.StartupPath, "Data", "XML", "file.xml")
+        End Get
+    End Property
+
+    ''' <summary>The shipped file.xml; unless firstRun, with the Business/Corporate template chosen.</summary>
+    Public Sub Reset(Optional ByVal firstRun As Boolean = False)
+        Dim seeded As String = File.ReadAllText(Path.Combine(Application.StartupPath, "..", "..", "..", "src", "Data", "XML", "file.xml"))
+        If Not firstRun Then
+            seeded = seeded.Replace("<Template>UNSELECTED</Template>", "<Template>Corporate</Template>").Replace("<TCategory>UNSELECTED</TCategory>", "<TCategory>Business</TCategory>")
+        End If
+        Directory.CreateDirectory(Path.GetDirectoryName(DataFile))
+        File.WriteAllText(DataFile, seeded)
+        MyXmlClass.MyXmlObject = Nothing
+        MainForm.CultureID = "en"
+        MainForm.AppTheme = ThemeStyle.NormalColor
+        Threading.Thread.CurrentThread.CurrentUICulture = New Globalization.CultureInfo("en")
+    End Sub
+
+    ''' <summary>
+    ''' Runs a test on a thread of its own: closing the main window ends its thread's message loops
+    ''' (Application.ExitThread), which must not reach the next test.
+    ''' </summary>
+    Public Sub OnOwnThread(ByVal body As Action)
+        Dim failure As Exception = Nothing
+        Dim thread As New Threading.Thread(Sub()
+                                               Try
+                                                   body()
+                                               Catch ex As Exception
+                                                   failure = ex
+                                               End Try
+                                           End Sub)
+        thread.SetApartmentState(Threading.ApartmentState.STA)
+        thread.Start()
+        thread.Join()
+        If failure IsNot Nothing Then Throw New Exception(failure.Message, failure)
+    End Sub
+
+    Public Function Start() As MainForm
+        Dim main As New MainForm()
+        main.Show()
+        Pump(Function() main.Visible)
+        Return main
+    End Function
+
+    Public Function Pump(ByVal until As Func(Of Boolean), Optional ByVal milliseconds As Integer = 3000) As Boolean
+        Dim ends As DateTime = DateTime.Now.AddMilliseconds(milliseconds)
+        While Not until() AndAlso DateTime.Now < ends
+            Application.DoEvents()
+            Threading.Thread.Sleep(10)
+        End While
+        Return until()
+    End Function
+
+    ''' <summary>Runs the action while each form opened meanwhile is handed once to onDialog (a UI-thread timer).</summary>
+    Public Sub WithDialogs(ByVal action As Action, ByVal onDialog As Action(Of Form))
+        Dim seen As List(Of Form) = Application.OpenForms.Cast(Of Form)().ToList()
+        Using timer As New Timer With {.Interval = 300}
+            AddHandler timer.Tick, Sub()
+                                       For Each f As Form In Application.OpenForms.Cast(Of Form)().Except(seen).ToArray()
+                                           seen.Add(f)
+                                           f.BeginInvoke(New MethodInvoker(Sub() onDialog(f)))
+                                       Next
+                                       ' A message wakes a modal loop whose form was closed from a nested one.
+                                       If Application.OpenForms.Count > 0 Then Application.OpenForms(0).BeginInvoke(New MethodInvoker(Sub()
+                                                                                                                                      End Sub))
+                                   End Sub
+            timer.Start()
+            action()
+        End Using
+    End Sub
+
+    Public Sub ClickButton(ByVal form As Form, ByVal text As String)
+        All(form).OfType(Of Button)().First(Function(b) b.Text.Replace("&", "") = text).PerformClick()
+    End Sub
+
+    Public Function All(ByVal parent As Control) As IEnumerable(Of Control)
+        Dim found As New List(Of Control)
+        For Each child As Control In parent.Controls
+            found.Add(child)
+            found.AddRange(All(child))
+        Next
+        Return found
+    End Function
+
+    Public Function Field(ByVal target As Object, ByVal name As String) As Object
+        Return target.GetType().GetField(name, BindingFlags.NonPublic Or BindingFlags.Public Or BindingFlags.Instance Or BindingFlags.IgnoreCase).GetValue(target)
+    End Function
+
+    Public Sub Raise(ByVal target As Object, ByVal method As String, ByVal args As Object)
+        target.GetType().GetMethod(method, BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(target, New Object() {args})
+    End Sub
+
+    Public Function Saved(ByVal table As String, ByVal column As String) As String
+        Dim ds As New DataSet()
+        ds.ReadXml(DataFile)
+        Return CStr(ds.Tables(table).Rows(0)(column))
+    End Function
+End Module

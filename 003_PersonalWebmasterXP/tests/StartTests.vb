@@ -1,0 +1,66 @@
+Imports SteepValley.Windows.Forms
+
+Public Class StartTests
+    Private Shared Sub ChooseFirstTemplate(ByVal selection As frmTemplateSelection)
+        Dim categories As XPListView = selection.XpListViewPanel1.XpListView1
+        categories.Items(0).Selected = True
+        Pump(Function() All(selection.templateViewer).OfType(Of PictureBox)().Any())
+        Raise(All(selection.templateViewer).OfType(Of PictureBox)().First(), "OnClick", EventArgs.Empty)
+    End Sub
+
+    <Fact>
+    Public Sub FirstRunChoosesATemplateThenItsPages()
+        OnOwnThread(AddressOf FirstRun)
+    End Sub
+
+    Private Sub FirstRun()
+        Reset(firstRun:=True)
+        Dim categories As String() = Nothing
+        Dim main As MainForm = Nothing
+        WithDialogs(Sub() main = Start(), Sub(dialog)
+                                              If TypeOf dialog Is frmTemplateSelection Then
+                                                  categories = CType(dialog, frmTemplateSelection).XpListViewPanel1.XpListView1.Items.Cast(Of ListViewItem)().Select(Function(i) i.Text).ToArray()
+                                                  ChooseFirstTemplate(CType(dialog, frmTemplateSelection))
+                                              ElseIf TypeOf dialog Is TemplateLargeView Then
+                                                  ClickButton(dialog, "Select")
+                                              ElseIf TypeOf dialog Is SelectedPages Then
+                                                  ClickButton(dialog, "OK")
+                                              End If
+                                          End Sub)
+        Assert.Equal(New String() {"Business", "Personal"}, categories)
+        Assert.Equal("Business", Saved("ApplicationParameters", "TCategory"))
+        Assert.Equal("Corporate", Saved("ApplicationParameters", "Template"))
+        Assert.True(File.Exists(Path.Combine(Application.StartupPath, "Data", "MemberImages", "home.jpg")))
+        Assert.True(main.Visible)
+        main.Close()
+    End Sub
+
+    <Fact>
+    Public Sub ReturnClosesTheLargeViewAndGermanNamesTheCategories()
+        OnOwnThread(AddressOf ReturnAndClose)
+    End Sub
+
+    Private Sub ReturnAndClose()
+        Reset(firstRun:=True)
+        MainForm.CultureID = "de"
+        Dim categories As String() = Nothing
+        Dim returned As Boolean = False
+        Dim main As New MainForm()
+        ' Application.Exit disposes the main window while it is still being shown (Mono then reports it).
+        WithDialogs(Sub() Assert.Throws(Of ObjectDisposedException)(Sub() main.Show()), Sub(dialog)
+                                              If TypeOf dialog Is frmTemplateSelection Then
+                                                  categories = CType(dialog, frmTemplateSelection).XpListViewPanel1.XpListView1.Items.Cast(Of ListViewItem)().Select(Function(i) i.Text).ToArray()
+                                                  ChooseFirstTemplate(CType(dialog, frmTemplateSelection))
+                                                  returned = True
+                                                  dialog.Close()
+                                              ElseIf TypeOf dialog Is TemplateLargeView Then
+                                                  ClickButton(dialog, "Zurück")
+                                              End If
+                                          End Sub)
+        Assert.Equal(New String() {"Geschäftliche", "Privat"}, categories)
+        Assert.True(returned)
+        ' Closing Template Selection before a template is chosen ends the program.
+        Assert.True(main.IsDisposed)
+        Assert.Equal("UNSELECTED", Saved("ApplicationParameters", "Template"))
+    End Sub
+End Class
