@@ -7,7 +7,7 @@ Public Class AboutUsContents
     Private Shared instance As AboutUsContents
 
     Public Shared Function CreateInstance() As AboutUsContents
-        If instance Is Nothing Then
+        If instance Is Nothing OrElse instance.IsDisposed Then
             instance = New AboutUsContents()
         End If
         Return instance

@@ -7,7 +7,7 @@ Public Class ContactUsContents
     Private Shared instance As ContactUsContents
 
     Public Shared Function CreateInstance() As ContactUsContents
-        If instance Is Nothing Then
+        If instance Is Nothing OrElse instance.IsDisposed Then
             instance = New ContactUsContents()
         End If
         Return instance

@@ -7,7 +7,7 @@ Public Class GuestBookContents
     Private Shared instance As GuestBookContents
 
     Public Shared Function CreateInstance() As GuestBookContents
-        If instance Is Nothing Then
+        If instance Is Nothing OrElse instance.IsDisposed Then
             instance = New GuestBookContents()
         End If
         Return instance

@@ -7,7 +7,7 @@ Public Class HomeContents
     Private Shared instance As HomeContents
 
     Public Shared Function CreateInstance() As HomeContents
-        If instance Is Nothing Then
+        If instance Is Nothing OrElse instance.IsDisposed Then
             instance = New HomeContents()
         End If
         Return instance

@@ -7,7 +7,7 @@ Public Class PhotoGallery
     Private Shared instance As PhotoGallery
 
     Public Shared Function CreateInstance() As PhotoGallery
-        If instance Is Nothing Then
+        If instance Is Nothing OrElse instance.IsDisposed Then
             instance = New PhotoGallery()
         End If
         Return instance

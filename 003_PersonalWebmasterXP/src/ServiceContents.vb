@@ -7,7 +7,7 @@ Public Class ServiceContents
     Private Shared instance As ServiceContents
 
     Public Shared Function CreateInstance() As ServiceContents
-        If instance Is Nothing Then
+        If instance Is Nothing OrElse instance.IsDisposed Then
             instance = New ServiceContents()
         End If
         Return instance

@@ -8,7 +8,7 @@ Public Class ctlPageView
     Public ViewPage As String
 
     Public Shared Function CreateInstance() As ctlPageView
-        If instance Is Nothing Then
+        If instance Is Nothing OrElse instance.IsDisposed Then
             instance = New ctlPageView()
         End If
         Return instance

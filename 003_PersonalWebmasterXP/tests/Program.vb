@@ -42,7 +42,7 @@ Public Module Program
         thread.SetApartmentState(Threading.ApartmentState.STA)
         thread.Start()
         thread.Join()
-        If failure IsNot Nothing Then Throw New Exception(failure.Message, failure)
+        If failure IsNot Nothing Then Runtime.ExceptionServices.ExceptionDispatchInfo.Capture(failure).Throw()
     End Sub
 
     Public Function Start() As MainForm
@@ -79,8 +79,10 @@ Public Module Program
         End Using
     End Sub
 
-    Public Sub ClickButton(ByVal form As Form, ByVal text As String)
-        All(form).OfType(Of Button)().First(Function(b) b.Text.Replace("&", "") = text).PerformClick()
+    ''' <summary>Clicks the button with one of the texts (a message box may speak the UI language); else closes the form.</summary>
+    Public Sub ClickButton(ByVal form As Form, ByVal ParamArray texts() As String)
+        Dim button As Button = All(form).OfType(Of Button)().FirstOrDefault(Function(b) texts.Contains(b.Text.Replace("&", "")))
+        If button Is Nothing Then form.Close() Else button.PerformClick()
     End Sub
 
     Public Function All(ByVal parent As Control) As IEnumerable(Of Control)
@@ -104,5 +106,14 @@ Public Module Program
         Dim ds As New DataSet()
         ds.ReadXml(DataFile)
         Return CStr(ds.Tables(table).Rows(0)(column))
+    End Function
+End Module
+
+Public Module Messages
+    ''' <summary>The text of a message box (Mono's message box keeps it in a field).</summary>
+    Public Function MessageText(ByVal box As Form) As String
+        Dim text As Reflection.FieldInfo = box.GetType().GetField("msgbox_text", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance)
+        If text Is Nothing Then Return box.Text
+        Return CStr(text.GetValue(box))
     End Function
 End Module
