@@ -64,15 +64,16 @@ Public Module Program
     ''' <summary>Runs the action while each form opened meanwhile is handed once to onDialog (a UI-thread timer).</summary>
     Public Sub WithDialogs(ByVal action As Action, ByVal onDialog As Action(Of Form))
         Dim seen As List(Of Form) = Application.OpenForms.Cast(Of Form)().ToList()
-        Using timer As New Timer With {.Interval = 300}
+        ' Posting to a control of this thread wakes a modal loop whose form was closed from a nested one.
+        Using waker As New Control(), timer As New Timer With {.Interval = 300}
+            waker.CreateControl()
             AddHandler timer.Tick, Sub()
-                                       For Each f As Form In Application.OpenForms.Cast(Of Form)().Except(seen).ToArray()
+                                       For Each f As Form In Application.OpenForms.Cast(Of Form)().Except(seen).Where(Function(o) o.IsHandleCreated).ToArray()
                                            seen.Add(f)
-                                           f.BeginInvoke(New MethodInvoker(Sub() onDialog(f)))
+                                           waker.BeginInvoke(New MethodInvoker(Sub() onDialog(f)))
                                        Next
-                                       ' A message wakes a modal loop whose form was closed from a nested one.
-                                       If Application.OpenForms.Count > 0 Then Application.OpenForms(0).BeginInvoke(New MethodInvoker(Sub()
-                                                                                                                                      End Sub))
+                                       waker.BeginInvoke(New MethodInvoker(Sub()
+                                                                           End Sub))
                                    End Sub
             timer.Start()
             action()
@@ -82,7 +83,11 @@ Public Module Program
     ''' <summary>Clicks the button with one of the texts (a message box may speak the UI language); else closes the form.</summary>
     Public Sub ClickButton(ByVal form As Form, ByVal ParamArray texts() As String)
         Dim button As Button = All(form).OfType(Of Button)().FirstOrDefault(Function(b) texts.Contains(b.Text.Replace("&", "")))
-        If button Is Nothing Then form.Close() Else button.PerformClick()
+        If button Is Nothing Then
+            form.Close()
+        Else
+            button.PerformClick()
+        End If
     End Sub
 
     Public Function All(ByVal parent As Control) As IEnumerable(Of Control)

@@ -54,7 +54,7 @@ static class Ui
         {
             timer.Tick += (s, e) =>
             {
-                foreach (Form f in Application.OpenForms.Cast<Form>().Except(seen).ToArray())
+                foreach (Form f in Application.OpenForms.Cast<Form>().Except(seen).Where(o => o.IsHandleCreated).ToArray())
                 {
                     seen.Add(f);
                     f.BeginInvoke((MethodInvoker)(() => onDialog(f)));
