@@ -82,6 +82,11 @@ Public Module Program
 
     ''' <summary>Clicks the button with one of the texts (a message box may speak the UI language); else closes the form.</summary>
     Public Sub ClickButton(ByVal form As Form, ByVal ParamArray texts() As String)
+        If form.InvokeRequired Then
+            ' A message box of a background thread is answered on its own thread.
+            form.BeginInvoke(New MethodInvoker(Sub() ClickButton(form, texts)))
+            Return
+        End If
         Dim button As Button = All(form).OfType(Of Button)().FirstOrDefault(Function(b) texts.Contains(b.Text.Replace("&", "")))
         If button Is Nothing Then
             form.Close()
