@@ -1,10 +1,14 @@
 ''' <summary>
-''' The page's contents editor (its fields come with the page editors).
+''' The contents editor of the About page.
 ''' </summary>
 Public Class AboutUsContents
-    Inherits UserControl
+    Inherits PageContents
 
     Private Shared instance As AboutUsContents
+
+    Public Sub New()
+        MyBase.New("About", "Title", "Text")
+    End Sub
 
     Public Shared Function CreateInstance() As AboutUsContents
         If instance Is Nothing OrElse instance.IsDisposed Then

@@ -1,10 +1,14 @@
 ''' <summary>
-''' The page's contents editor (its fields come with the page editors).
+''' The contents editor of the ContactUS page.
 ''' </summary>
 Public Class ContactUsContents
-    Inherits UserControl
+    Inherits PageContents
 
     Private Shared instance As ContactUsContents
+
+    Public Sub New()
+        MyBase.New("ContactUS", "Title", "Text", "Email", "Phone", "Address")
+    End Sub
 
     Public Shared Function CreateInstance() As ContactUsContents
         If instance Is Nothing OrElse instance.IsDisposed Then

@@ -1,10 +1,14 @@
 ''' <summary>
-''' The page's contents editor (its fields come with the page editors).
+''' The contents editor of the GuestBook page.
 ''' </summary>
 Public Class GuestBookContents
-    Inherits UserControl
+    Inherits PageContents
 
     Private Shared instance As GuestBookContents
+
+    Public Sub New()
+        MyBase.New("GuestBook", "Title", "Text")
+    End Sub
 
     Public Shared Function CreateInstance() As GuestBookContents
         If instance Is Nothing OrElse instance.IsDisposed Then

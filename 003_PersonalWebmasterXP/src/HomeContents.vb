@@ -1,10 +1,14 @@
 ''' <summary>
-''' The page's contents editor (its fields come with the page editors).
+''' The contents editor of the Home page.
 ''' </summary>
 Public Class HomeContents
-    Inherits UserControl
+    Inherits PageContents
 
     Private Shared instance As HomeContents
+
+    Public Sub New()
+        MyBase.New("Home", "Title", "Text")
+    End Sub
 
     Public Shared Function CreateInstance() As HomeContents
         If instance Is Nothing OrElse instance.IsDisposed Then

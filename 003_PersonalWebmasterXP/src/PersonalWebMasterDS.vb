@@ -19,7 +19,7 @@
         AddTable("Services", "Title", "Text")
         AddTable("About", "Title", "Text")
         AddTable("GuestBook", "Title", "Text")
-        AddTable("ContactUS", "Title", "Text")
+        AddTable("ContactUS", "Title", "Text", "Email", "Phone", "Address")
     End Sub
 
     Private Sub AddTable(ByVal name As String, ByVal ParamArray columns() As String)

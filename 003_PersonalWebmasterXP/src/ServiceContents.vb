@@ -1,10 +1,14 @@
 ''' <summary>
-''' The page's contents editor (its fields come with the page editors).
+''' The contents editor of the Services page.
 ''' </summary>
 Public Class ServiceContents
-    Inherits UserControl
+    Inherits PageContents
 
     Private Shared instance As ServiceContents
+
+    Public Sub New()
+        MyBase.New("Services", "Title", "Text")
+    End Sub
 
     Public Shared Function CreateInstance() As ServiceContents
         If instance Is Nothing OrElse instance.IsDisposed Then
