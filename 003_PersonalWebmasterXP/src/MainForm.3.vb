@@ -383,9 +383,13 @@ Partial Public Class MainForm
             Dim appResource As New System.Resources.ResourceManager(GetType(MainForm))
             ' Choosing Yes opens the "PurchaseSite" URL from the application settings. If that key
             ' is absent, Process.Start gets Nothing and throws, and the Catch below shows the
-            ' message.
+            ' message. Mono cannot open a URL itself: there the desktop's opener, xdg-open, is started.
             If MessageBox.Show(appResource.GetString("themeNotice"), "Melretra Personal Edition 1.0", MessageBoxButtons.YesNo, MessageBoxIcon.Question) = Windows.Forms.DialogResult.Yes Then
-                System.Diagnostics.Process.Start(System.Configuration.ConfigurationSettings.AppSettings("PurchaseSite"))
+                If Environment.OSVersion.Platform = PlatformID.Unix Then
+                    System.Diagnostics.Process.Start("xdg-open", System.Configuration.ConfigurationSettings.AppSettings("PurchaseSite"))
+                Else
+                    System.Diagnostics.Process.Start(System.Configuration.ConfigurationSettings.AppSettings("PurchaseSite"))
+                End If
             End If
 
         Catch ex As Exception

@@ -54,7 +54,7 @@ Public Class MainWindowTests
     End Sub
 
     <Fact>
-    Public Sub AppearanceItemsChangeTheThemeThenShowTheNotice()
+    Public Sub AppearanceItemsChangeTheThemeAndYesOpensThePurchaseSite()
         OnOwnThread(Sub()
                         Reset()
                         Dim main As MainForm = Start()
@@ -70,10 +70,15 @@ Public Class MainWindowTests
                         Assert.Equal(ThemeStyle.Metallic, main.XpTaskBoxHome.Theme)
                         Assert.Same(main.MetallicImageList, main.ToolBar1.ImageList)
                         Assert.Equal("Metallisch", main.mnuMetalic.Text)
-                        ' Yes hands the PurchaseSite setting to the desktop's URL opener; a failure is reported, not thrown.
-                        WithDialogs(Sub() main.mnuHotStead.PerformClick(), Sub(dialog) ClickButton(dialog, "Yes", "Ja", "OK"))
+                        ' Yes hands the PurchaseSite setting to the desktop's URL opener, xdg-open, which starts $BROWSER.
+                        Dim browser As String = Path.Combine(Path.GetTempPath(), "browser" & Guid.NewGuid().ToString("N"))
+                        File.WriteAllText(browser, "#!/bin/sh" & vbLf & "echo ""$1"" > """ & browser & ".url""" & vbLf)
+                        Process.Start("chmod", "+x " & browser).WaitForExit()
+                        Environment.SetEnvironmentVariable("BROWSER", browser)
+                        WithDialogs(Sub() main.mnuHotStead.PerformClick(), Sub(dialog) ClickButton(dialog, "Yes", "Ja"))
                         Assert.Equal(ThemeStyle.HomeStead, main.XpTaskPanel1.Theme)
-                        Assert.Equal("http://127.0.0.1:8080/", Configuration.ConfigurationManager.AppSettings("PurchaseSite"))
+                        Assert.True(Pump(Function() File.Exists(browser & ".url") AndAlso File.ReadAllText(browser & ".url").Trim() <> "", 10000))
+                        Assert.Equal("http://127.0.0.1:8080/", File.ReadAllText(browser & ".url").Trim())
                         main.Close()
                     End Sub)
     End Sub
