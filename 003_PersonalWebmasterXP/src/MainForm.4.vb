@@ -49,6 +49,12 @@ Partial Public Class MainForm
     Private Sub MainForm_Load(ByVal sender As Object, ByVal e As System.EventArgs)
 
 
+        ' An unregistered copy shows the registration form once; the program goes on when it closes.
+        If Not IsRegistered() Then
+            Dim registration As New RegistrationForm()
+            registration.ShowDialog()
+        End If
+
         Try
             ' Everything below reads the loaded data. Only a missing file is swallowed, and it
             ' also skips every remaining setup step in this method.
@@ -307,6 +313,7 @@ Partial Public Class MainForm
             frm.ShowDialog()
             UpdateSideMenu()
         ElseIf e.Button.Tag = "DownloadTemplates" Then
+            SetDownlaodServerInfo()
             Dim downloadfrm As DownloadTemplatesForm = New DownloadTemplatesForm
             downloadfrm.ShowDialog()
         ElseIf e.Button.Tag = "AboutMelreTra" Then
@@ -525,6 +532,7 @@ Partial Public Class MainForm
     End Sub
 
     Private Sub MenuItem1_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MenuItem1.Click
+        SetDownlaodServerInfo()
         Dim downloadfrm As DownloadTemplatesForm = New DownloadTemplatesForm
         downloadfrm.ShowDialog()
     End Sub

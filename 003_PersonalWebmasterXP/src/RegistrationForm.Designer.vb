@@ -24,6 +24,12 @@ Partial Public Class RegistrationForm
     Friend WithEvents servertxt As System.Windows.Forms.TextBox
     Friend WithEvents AddressTxt As System.Windows.Forms.TextBox
     Friend WithEvents Emailtxt As System.Windows.Forms.TextBox
+    Friend WithEvents lblName As System.Windows.Forms.Label
+    Friend WithEvents nametxt As System.Windows.Forms.TextBox
+    Friend WithEvents lblCountry As System.Windows.Forms.Label
+    Friend WithEvents countrytxt As System.Windows.Forms.TextBox
+    Friend WithEvents lblSerial As System.Windows.Forms.Label
+    Friend WithEvents serialtxt As System.Windows.Forms.TextBox
 
     <System.Diagnostics.DebuggerStepThrough()> Private Sub InitializeComponent()
         Me.Label1 = New System.Windows.Forms.Label
@@ -172,6 +178,31 @@ Partial Public Class RegistrationForm
         '
         Me.AutoScaleBaseSize = New System.Drawing.Size(6, 14)
         Me.ClientSize = New System.Drawing.Size(512, 229)
+        '
+        'Name, Country and Serial: the other inputs of the registration request
+        '
+        Me.lblName = New System.Windows.Forms.Label
+        Me.nametxt = New System.Windows.Forms.TextBox
+        Me.lblCountry = New System.Windows.Forms.Label
+        Me.countrytxt = New System.Windows.Forms.TextBox
+        Me.lblSerial = New System.Windows.Forms.Label
+        Me.serialtxt = New System.Windows.Forms.TextBox
+        Me.lblName.Location = New System.Drawing.Point(344, 72)
+        Me.lblName.Size = New System.Drawing.Size(56, 16)
+        Me.lblName.Text = "Name"
+        Me.nametxt.Location = New System.Drawing.Point(400, 72)
+        Me.nametxt.Size = New System.Drawing.Size(96, 21)
+        Me.lblCountry.Location = New System.Drawing.Point(344, 96)
+        Me.lblCountry.Size = New System.Drawing.Size(56, 16)
+        Me.lblCountry.Text = "Country"
+        Me.countrytxt.Location = New System.Drawing.Point(400, 96)
+        Me.countrytxt.Size = New System.Drawing.Size(96, 21)
+        Me.lblSerial.Location = New System.Drawing.Point(344, 120)
+        Me.lblSerial.Size = New System.Drawing.Size(56, 16)
+        Me.lblSerial.Text = "Serial"
+        Me.serialtxt.Location = New System.Drawing.Point(400, 120)
+        Me.serialtxt.Size = New System.Drawing.Size(96, 21)
+        Me.Controls.AddRange(New System.Windows.Forms.Control() {Me.lblName, Me.nametxt, Me.lblCountry, Me.countrytxt, Me.lblSerial, Me.serialtxt})
         Me.Controls.Add(Me.Button2)
         Me.Controls.Add(Me.Button1)
         Me.Controls.Add(Me.remotedirtxt)

@@ -20,12 +20,25 @@ Partial Public Class RegistrationForm
 
     End Sub
 
+    ''' <summary>
+    ''' Register User: sends the registration request; the server's key is then saved to User.dat.
+    ''' </summary>
     Private Sub Button2_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button2.Click
-
+        If clientController.clientReq.RegistrationRequest(servertxt.Text, Emailtxt.Text, AddressTxt.Text, nametxt.Text, countrytxt.Text, serialtxt.Text) Then
+            MsgBox("The registration succeeded.", MsgBoxStyle.Information, "Melretra Personal Edition 1.0")
+            Me.Close()
+        Else
+            MsgBox(ClientConnection.vAlreadyRegistered, MsgBoxStyle.Exclamation, "Melretra Personal Edition 1.0")
+        End If
     End Sub
 
+    ''' <summary>
+    ''' Test Connection: tests the FTP server of the server box.
+    ''' </summary>
     Private Sub Button1_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button1.Click
-
+        TestConnectionForm.ftpStr = servertxt.Text
+        Dim frm As New TestConnectionForm(Me)
+        frm.ShowDialog()
     End Sub
 
 End Class

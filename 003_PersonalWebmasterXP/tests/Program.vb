@@ -12,8 +12,18 @@ Public Module Program
         End Get
     End Property
 
-    ''' <summary>The shipped file.xml; unless firstRun, with the Business/Corporate template chosen.</summary>
-    Public Sub Reset(Optional ByVal firstRun As Boolean = False)
+    ''' <summary>The shipped file.xml (unless firstRun, with a template chosen) and, unless unregistered, a User.dat.</summary>
+    Public Sub Reset(Optional ByVal firstRun As Boolean = False, Optional ByVal registered As Boolean = True)
+        Dim userDat As String = Path.Combine(Application.StartupPath, "User.dat")
+        File.Delete(userDat)
+        If registered Then
+            Using stream As FileStream = File.Create(userDat)
+                Dim key As New CDKeyModal()
+                key.CDKey = "TEST-KEY"
+                Dim formatter As New Runtime.Serialization.Formatters.Binary.BinaryFormatter()
+                formatter.Serialize(stream, key)
+            End Using
+        End If
         Dim seeded As String = File.ReadAllText(Path.Combine(Application.StartupPath, "..", "..", "..", "src", "Data", "XML", "file.xml"))
         If Not firstRun Then
             seeded = seeded.Replace("<Template>UNSELECTED</Template>", "<Template>Corporate</Template>").Replace("<TCategory>UNSELECTED</TCategory>", "<TCategory>Business</TCategory>")
@@ -107,6 +117,10 @@ Public Module Program
     Public Function Field(ByVal target As Object, ByVal name As String) As Object
         Return target.GetType().GetField(name, BindingFlags.NonPublic Or BindingFlags.Public Or BindingFlags.Instance Or BindingFlags.IgnoreCase).GetValue(target)
     End Function
+
+    Public Sub SetField(ByVal target As Object, ByVal name As String, ByVal value As Object)
+        target.GetType().GetField(name, BindingFlags.NonPublic Or BindingFlags.Public Or BindingFlags.Instance).SetValue(target, value)
+    End Sub
 
     Public Sub Raise(ByVal target As Object, ByVal method As String, ByVal args As Object)
         target.GetType().GetMethod(method, BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(target, New Object() {args})

@@ -11,9 +11,13 @@ Public Class Servers
     Private http As Process
 
     Public Sub New()
+        Me.New(True)
+    End Sub
+
+    Friend Sub New(ByVal withHttp As Boolean)
         Directory.CreateDirectory(FtpRoot)
         ftp = Launch("-m pyftpdlib -i 127.0.0.1 -p " & FtpPort & " -w -u user -P pass -d " & FtpRoot, FtpPort)
-        StartHttp()
+        If withHttp Then StartHttp()
     End Sub
 
     Private Shared Function Launch(ByVal arguments As String, ByVal port As Integer) As Process
@@ -35,6 +39,7 @@ Public Class Servers
     End Sub
 
     Public Sub StopHttp()
+        If http Is Nothing Then Return
         Try
             http.Kill()
             http.WaitForExit()
