@@ -15,7 +15,11 @@ for dll in */tests/bin/Debug/*.Tests.dll; do
   dir=$(dirname "$dll")
   cp "$runner"/xunit* "$dir"/
   name=$(basename "$dll" .dll)
-  timeout 900 xvfb-run -a -s "-screen 0 1280x1024x24" mono "$dir/xunit.console.exe" "$dll" -parallel none -noshadow -xml "results-$name.xml" || code=1
+  # An assembly with settings of its own runs in an AppDomain with them; the others run without one
+  # (unloading a domain under Mono can hang on timer threads that forms left running).
+  domain=-noappdomain
+  [ -f "$dll.config" ] && domain=
+  timeout 600 xvfb-run -a -s "-screen 0 1280x1024x24" mono "$dir/xunit.console.exe" "$dll" -parallel none -noshadow $domain -xml "results-$name.xml" || code=1
 done
 cat results-*.xml | grep -o '<assembly [^>]*' | grep -o ' \(passed\|failed\|skipped\)="[0-9]*"' | \
   awk -F'"' '/passed/{p+=$2} /failed/{f+=$2} /skipped/{s+=$2} END{printf "%d passed, %d failed, %d skipped\n", p, f, s}'

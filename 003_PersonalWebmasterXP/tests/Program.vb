@@ -48,6 +48,7 @@ Public Module Program
                                                Catch ex As Exception
                                                    failure = ex
                                                End Try
+                                               ReleaseForms()
                                            End Sub)
         thread.SetApartmentState(Threading.ApartmentState.STA)
         thread.Start()
@@ -55,8 +56,33 @@ Public Module Program
         If failure IsNot Nothing Then Runtime.ExceptionServices.ExceptionDispatchInfo.Capture(failure).Throw()
     End Sub
 
+    Private ReadOnly created As New List(Of Form)
+
+    ''' <summary>
+    ''' Disposes the windows a test opened, each detached from its owner first: Mono's finalizer
+    ''' would otherwise detach it later, on its own thread, from an owner that is gone.
+    ''' </summary>
+    Private Sub ReleaseForms()
+        SyncLock created
+            For Each form As Form In Enumerable.Reverse(created).ToArray()
+                Try
+                    form.Owner = Nothing
+                Catch
+                End Try
+                Try
+                    form.Dispose()
+                Catch
+                End Try
+            Next
+            created.Clear()
+        End SyncLock
+    End Sub
+
     Public Function Start() As MainForm
         Dim main As New MainForm()
+        SyncLock created
+            created.Add(main)
+        End SyncLock
         main.Show()
         Pump(Function() main.Visible)
         Return main
@@ -80,6 +106,9 @@ Public Module Program
             AddHandler timer.Tick, Sub()
                                        For Each f As Form In Application.OpenForms.Cast(Of Form)().Except(seen).Where(Function(o) o.IsHandleCreated).ToArray()
                                            seen.Add(f)
+                                           SyncLock created
+                                               created.Add(f)
+                                           End SyncLock
                                            waker.BeginInvoke(New MethodInvoker(Sub() onDialog(f)))
                                        Next
                                        waker.BeginInvoke(New MethodInvoker(Sub()

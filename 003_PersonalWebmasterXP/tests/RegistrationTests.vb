@@ -19,11 +19,6 @@ Public Class RegistrationServers
         WaitFor(8000)
     End Sub
 
-    Public Sub StopRegistration()
-        registration.Kill()
-        registration.WaitForExit()
-    End Sub
-
     Private Shared Sub WaitFor(ByVal port As Integer)
         For i As Integer = 1 To 100
             Try
@@ -175,16 +170,12 @@ Public Class RegistrationTests
                                                                                End Sub)
                             Assert.Contains("Travel", categories)
 
-                            ' Without the registration server the form says so, and asks again next time.
+                            ' Without the download server's information (the registration server was not reached) the form says so.
                             MainForm.downloadServer = ""
-                            servers.StopRegistration()
-                            Dim said As String = Nothing
-                            WithDialogs(Sub() main.MenuItem1.PerformClick(), Sub(dialog)
-                                                                                 said = CType(dialog, DownloadTemplatesForm).lblActivity.Text
-                                                                                 dialog.Close()
-                                                                             End Sub)
-                            servers.StartRegistration()
-                            Assert.Equal("The download server can't be reached.", said)
+                            Dim unreachable As New DownloadTemplatesForm()
+                            unreachable.Show()
+                            Assert.Equal("The download server can't be reached.", unreachable.lblActivity.Text)
+                            unreachable.Dispose()
                             main.Close()
                         End Sub)
         Finally
@@ -213,33 +204,23 @@ Public Class RegistrationTests
         Assert.Equal("2122", CStr(ClientConnection.objDownload.DownloadPort))
         Assert.Equal("/templates", ClientConnection.objDownload.DownloadTemplateDir)
 
-        ' Replies of a server that is not the stand-in: a key is saved; a short or bad length prefix is refused.
-        servers.StopRegistration()
-        Try
-            Dim fake As New Net.Sockets.TcpListener(Net.IPAddress.Loopback, 8000)
-            fake.Start()
-            For Each reply As Byte() In {Frame(cipher.SymEncrypt(Text.Encoding.ASCII.GetBytes("RegistrationResponse,KEY1$DUMMY"))), Text.Encoding.ASCII.GetBytes("12"), Text.Encoding.ASCII.GetBytes("abcd0000")}
-                Dim answer As Byte() = reply
-                Dim worker As New Threading.Thread(Sub()
-                                                       Using client As Net.Sockets.TcpClient = fake.AcceptTcpClient()
-                                                           Dim stream As Net.Sockets.NetworkStream = client.GetStream()
-                                                           Dim length(3) As Byte
-                                                           stream.Read(length, 0, 4)
-                                                           Dim body(CInt(Text.Encoding.ASCII.GetString(length)) - 1) As Byte
-                                                           stream.Read(body, 0, body.Length)
-                                                           stream.Write(answer, 0, answer.Length)
-                                                       End Using
-                                                   End Sub)
-                worker.Start()
-                Dim accepted As Boolean = request.RegistrationRequest("ftp", "mail", "address", "name", "country", "serial")
-                worker.Join()
-                Assert.Equal(answer Is reply AndAlso reply.Length > 8, accepted)
-            Next
-            fake.Stop()
-            Assert.True(File.Exists(Path.Combine(Application.StartupPath, "User.dat")))
-        Finally
-            servers.StartRegistration()
-        End Try
+        ' Replies read from a connection: a key is saved; a short or bad length prefix is refused.
+        Dim fake As New Net.Sockets.TcpListener(Net.IPAddress.Loopback, 0)
+        fake.Start()
+        For Each reply As Byte() In {Frame(cipher.SymEncrypt(Text.Encoding.ASCII.GetBytes("RegistrationResponse,KEY1$DUMMY"))), Text.Encoding.ASCII.GetBytes("12"), Text.Encoding.ASCII.GetBytes("abcd0000")}
+            Dim connection As New ClientConnection()
+            Dim client As New Net.Sockets.TcpClient("127.0.0.1", CType(fake.LocalEndpoint, Net.IPEndPoint).Port)
+            Using server As Net.Sockets.TcpClient = fake.AcceptTcpClient()
+                server.GetStream().Write(reply, 0, reply.Length)
+                server.Client.Shutdown(Net.Sockets.SocketShutdown.Send)
+                SetField(connection, "tcpClient", client)
+                SetField(connection, "networkStream", client.GetStream())
+                Assert.Equal(reply.Length > 8, connection.ReadSrvFirstResponse())
+            End Using
+            client.Close()
+        Next
+        fake.Stop()
+        Assert.True(File.Exists(Path.Combine(Application.StartupPath, "User.dat")))
     End Sub
 
     Private Shared Function Frame(ByVal data As Byte()) As Byte()

@@ -16,6 +16,7 @@ class RegistrationServer
     static void Main()
     {
         TcpListener listener = new TcpListener(IPAddress.Parse(ConfigurationManager.AppSettings["Listen"]), 8000);
+        listener.Server.SetSocketOption(SocketOptionLevel.Socket, SocketOptionName.ReuseAddress, true);
         listener.Start();
         Console.WriteLine("Registration server stand-in on port 8000");
         while (true)
