@@ -20,7 +20,6 @@ namespace EnterpriseDT.Net.Ftp
     {
         public bool Dir { get; set; }
         public string Name { get; set; }
-        public long Size { get; set; }
     }
 
     public class FTPClient
@@ -66,7 +65,7 @@ namespace EnterpriseDT.Net.Ftp
         {
             List<FTPFile> files = new List<FTPFile>();
             foreach (FtpListItem item in Run(() => client.GetListing(dir)))
-                files.Add(new FTPFile { Dir = item.Type == FtpObjectType.Directory, Name = item.Name, Size = item.Size });
+                files.Add(new FTPFile { Dir = item.Type == FtpObjectType.Directory, Name = item.Name });
             return files.ToArray();
         }
 

@@ -32,7 +32,7 @@ namespace GotXtraCC
             BarValue = barValue + (reverse ? -barStep : barStep);
         }
 
-        public int Percent
+        private int Percent
         {
             get { return barMax <= barMin ? 0 : (int)(100L * (barValue - barMin) / (barMax - barMin)); }
         }

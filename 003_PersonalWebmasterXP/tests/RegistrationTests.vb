@@ -8,27 +8,14 @@ Public Class RegistrationServers
 
     Public Sub New()
         Dim stubs As String = Path.GetFullPath(Path.Combine(Application.StartupPath, "..", "..", "..", "..", "stubs", "RegistrationServer"))
-        downloads = Process.Start(New ProcessStartInfo("/usr/bin/python3", "-m pyftpdlib -i 127.0.0.1 -p 2122 -u download -P download -d " & Path.Combine(stubs, "ftproot")) With {.UseShellExecute = False, .RedirectStandardError = True})
+        downloads = Servers.Launch("-m pyftpdlib -i 127.0.0.1 -p 2122 -u download -P download -d " & Path.Combine(stubs, "ftproot"), 2122)
         StartRegistration()
-        WaitFor(2122)
     End Sub
 
     Public Sub StartRegistration()
         Dim stubs As String = Path.GetFullPath(Path.Combine(Application.StartupPath, "..", "..", "..", "..", "stubs", "RegistrationServer"))
         registration = Process.Start(New ProcessStartInfo("mono", Path.Combine(stubs, "bin", "Debug", "RegistrationServer.exe")) With {.UseShellExecute = False, .RedirectStandardOutput = True})
-        WaitFor(8000)
-    End Sub
-
-    Private Shared Sub WaitFor(ByVal port As Integer)
-        For i As Integer = 1 To 100
-            Try
-                Using c As New Net.Sockets.TcpClient("127.0.0.1", port)
-                    Return
-                End Using
-            Catch
-                Threading.Thread.Sleep(100)
-            End Try
-        Next
+        Servers.WaitFor(8000)
     End Sub
 
     Public Sub Dispose() Implements IDisposable.Dispose

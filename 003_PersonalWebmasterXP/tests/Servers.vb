@@ -20,19 +20,24 @@ Public Class Servers
         If withHttp Then StartHttp()
     End Sub
 
-    Private Shared Function Launch(ByVal arguments As String, ByVal port As Integer) As Process
+    Friend Shared Function Launch(ByVal arguments As String, ByVal port As Integer) As Process
         Dim server As Process = Process.Start(New ProcessStartInfo("/usr/bin/python3", arguments) With {.UseShellExecute = False, .RedirectStandardError = True, .RedirectStandardOutput = True})
+        WaitFor(port)
+        Return server
+    End Function
+
+    ''' <summary>Waits until something listens on the loopback port.</summary>
+    Friend Shared Sub WaitFor(ByVal port As Integer)
         For i As Integer = 1 To 100
             Try
                 Using c As New Net.Sockets.TcpClient("127.0.0.1", port)
-                    Exit For
+                    Return
                 End Using
             Catch
                 Threading.Thread.Sleep(100)
             End Try
         Next
-        Return server
-    End Function
+    End Sub
 
     Public Sub StartHttp()
         http = Launch("-m http.server 8080 --bind 127.0.0.1 --protocol HTTP/1.1 -d " & FtpRoot, 8080)
