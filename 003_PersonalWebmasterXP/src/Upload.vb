@@ -23,14 +23,17 @@ Partial Public Class Upload
         End If
     End Sub
 
-    Private Sub Report(ByVal text As String)
+    ''' <summary>
+    ''' Tells what happens; the Upload button is enabled again once the upload has finished.
+    ''' </summary>
+    Private Sub Report(ByVal text As String, Optional ByVal finished As Boolean = False)
         ' Nothing is told once the page is gone (the window was closed).
         If IsDisposed OrElse Not IsHandleCreated Then Return
         If InvokeRequired Then
-            BeginInvoke(New Action(Of String)(AddressOf Report), text)
+            BeginInvoke(New Action(Of String, Boolean)(AddressOf Report), text, finished)
         Else
             lblActivity.Text = text
-            btnUpload.Enabled = uploadThread Is Nothing OrElse Not uploadThread.IsAlive OrElse Thread.CurrentThread Is uploadThread
+            btnUpload.Enabled = finished
         End If
     End Sub
 
@@ -56,7 +59,7 @@ Partial Public Class Upload
         Try
             Report("Connecting to " & values(0) & " ...")
             If Not IsNumeric(values(3)) OrElse Not ftpBar.Connect(values(0), values(1), values(2), CInt(values(3))) Then
-                Report("The upload failed: could not log in to " & values(0) & ".")
+                Report("The upload failed: could not log in to " & values(0) & ".", True)
                 Return
             End If
             Dim template As String = IO.Path.Combine(Application.StartupPath, "templates", myds.GetUserTemplateCategory(), myds.GetUserTemplateName())
@@ -67,11 +70,11 @@ Partial Public Class Upload
             ftpBar.MakeDir(remote & "/Data")
             ftpBar.UploaDirectory(IO.Path.Combine(Application.StartupPath, "Data"), remote & "/Data")
             ftpBar.Disconnect()
-            Report("The site was uploaded.")
+            Report("The site was uploaded.", True)
         Catch ex As ThreadAbortException
-            Report("The upload was stopped.")
+            Report("The upload was stopped.", True)
         Catch ex As Exception
-            Report("The upload failed: " & ex.Message)
+            Report("The upload failed: " & ex.Message, True)
         End Try
     End Sub
 
