@@ -5,12 +5,12 @@ namespace SmartLibrary.Common
 	public partial class LTAboutBox
 	{
 		/// <summary>
-		/// The offset is the negative click position, so the window keeps its place under the pointer
-		/// while LabelCaption_MouseMove drags it.
+		/// The offset is the form's place less the pointer's screen position, so the form moves with the
+		/// pointer, without a jump, while LabelCaption_MouseMove drags it.
 		/// </summary>
 		private void LabelCaption_MouseDown(object sender, MouseEventArgs e)
 		{
-			ixMmouseOffset = new System.Drawing.Point(-e.X, -e.Y);
+			ixMmouseOffset = new System.Drawing.Point(Left - Control.MousePosition.X, Top - Control.MousePosition.Y);
 		}
 	}
 }
