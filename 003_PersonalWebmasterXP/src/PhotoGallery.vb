@@ -107,8 +107,12 @@ Partial Public Class PhotoGallery
         Dim optimizer As New ImageOptimizer(640, 480, 80)
         For Each file As String In dlgPictures.FileNames
             Dim name As String = IO.Path.GetFileName(file)
-            optimizer.Optimize(file, IO.Path.Combine(folder, name))
-            myds.AddPicture(Album, name)
+            Try
+                optimizer.Optimize(file, IO.Path.Combine(folder, name))
+                myds.AddPicture(Album, name)
+            Catch ex As Exception
+                MsgBox(ex.Message)
+            End Try
         Next
         ShowPictures()
     End Sub

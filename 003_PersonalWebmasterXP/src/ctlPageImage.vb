@@ -32,7 +32,11 @@ Public Class ctlPageImage
 
     Private Sub btnPick_Click(ByVal sender As Object, ByVal e As EventArgs) Handles btnPick.Click
         If pageName Is Nothing OrElse dlgImage.ShowDialog() <> DialogResult.OK Then Return
-        MemberImage.Replace(pageName, dlgImage.FileName)
+        Try
+            MemberImage.Replace(pageName, dlgImage.FileName)
+        Catch ex As Exception
+            MsgBox(ex.Message)
+        End Try
         Page = pageName
     End Sub
 

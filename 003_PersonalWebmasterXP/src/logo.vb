@@ -22,7 +22,11 @@ Public Class logo
 
     Private Sub btnPick_Click(ByVal sender As Object, ByVal e As EventArgs) Handles btnPick.Click
         If dlgLogo.ShowDialog() <> DialogResult.OK Then Return
-        MemberImage.Replace("LOGO", dlgLogo.FileName)
+        Try
+            MemberImage.Replace("LOGO", dlgLogo.FileName)
+        Catch ex As Exception
+            MsgBox(ex.Message)
+        End Try
         picLogo.Image = MemberImage.Load("LOGO")
     End Sub
 End Class

@@ -103,6 +103,29 @@ Public Class PagesTests
     End Sub
 
     <Fact>
+    Public Sub ANonImagePickedForAPageImageIsToldAndTheImageKept()
+        OnOwnThread(Sub()
+                        ChosenTemplate()
+                        Dim main As MainForm = Start()
+                        Raise(main.lnkHomeImage, "OnClick", EventArgs.Empty)
+                        Dim page As ctlPageImage = Shown(Of ctlPageImage)(main)
+                        Dim file As String = Path.Combine(Path.GetDirectoryName(Picked(1, 1)), "notimage.jpg")
+                        IO.File.WriteAllText(file, "plain text")
+                        page.dlgImage.InitialDirectory = Path.GetDirectoryName(file)
+                        page.dlgImage.FileName = Path.GetFileName(file)
+                        Dim told As New List(Of String)
+                        WithDialogs(Sub() page.btnPick.PerformClick(), Sub(dialog)
+                                                                          told.Add(MessageText(dialog))
+                                                                          ClickButton(dialog, "Open", "OK")
+                                                                      End Sub)
+                        Assert.Contains(told, Function(text) text.Contains("notimage.jpg is not a valid image file"))
+                        Assert.Equal(New Size(300, 200), page.PictureBox1.Image.Size)
+                        Assert.True(main.Visible)
+                        main.Close()
+                    End Sub)
+    End Sub
+
+    <Fact>
     Public Sub TheApplicationParametersPageReplacesTheLogo()
         OnOwnThread(Sub()
                         ChosenTemplate()
