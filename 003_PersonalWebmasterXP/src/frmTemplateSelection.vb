@@ -134,12 +134,13 @@ Public Class frmTemplateSelection
     End Sub
     ''' <summary>
     ''' If no template category has been stored yet, closing this window quits the whole
-    ''' application.
+    ''' application, once the main window has loaded: under Mono a main window disposed while it
+    ''' is still loading cannot be shown afterwards.
     ''' </summary>
     Private Sub frmTemplateSelection_Closing(ByVal sender As Object, ByVal e As CancelEventArgs) Handles MyBase.Closing
         Dim temp As String = myds.GetUserTemplateCategory()
         If temp = "UNSELECTED" Then
-            Application.Exit()
+            mainfrm.BeginInvoke(New MethodInvoker(AddressOf Application.Exit))
         End If
     End Sub
 End Class

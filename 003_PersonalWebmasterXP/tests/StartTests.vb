@@ -46,8 +46,7 @@ Public Class StartTests
         Dim categories As String() = Nothing
         Dim returned As Boolean = False
         Dim main As New MainForm()
-        ' Application.Exit disposes the main window while it is still being shown (Mono then reports it).
-        WithDialogs(Sub() Assert.Throws(Of ObjectDisposedException)(Sub() main.Show()), Sub(dialog)
+        WithDialogs(Sub() main.Show(), Sub(dialog)
                                               If TypeOf dialog Is frmTemplateSelection Then
                                                   categories = CType(dialog, frmTemplateSelection).XpListViewPanel1.XpListView1.Items.Cast(Of ListViewItem)().Select(Function(i) i.Text).ToArray()
                                                   ChooseFirstTemplate(CType(dialog, frmTemplateSelection))
@@ -59,8 +58,8 @@ Public Class StartTests
                                           End Sub)
         Assert.Equal(New String() {"Geschäftliche", "Privat"}, categories)
         Assert.True(returned)
-        ' Closing Template Selection before a template is chosen ends the program.
-        Assert.True(main.IsDisposed)
+        ' Closing Template Selection before a template is chosen ends the program once the main window has loaded.
+        Assert.True(Pump(Function() main.IsDisposed))
         Assert.Equal("UNSELECTED", Saved("ApplicationParameters", "Template"))
     End Sub
 End Class
