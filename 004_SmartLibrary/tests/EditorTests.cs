@@ -103,11 +103,14 @@ public class EditorTests
         about.Show();
         about.Location = new System.Drawing.Point(10, 10);
         Label caption = (Label)Ui.Field(about, "LabelCaption");
-        Ui.Call(caption, "OnMouseDown", new MouseEventArgs(MouseButtons.Left, 1, 30, 5, 0));
-        Cursor.Position = new System.Drawing.Point(300, 200);
-        Ui.Pump(() => Control.MousePosition == new System.Drawing.Point(300, 200));
-        Ui.Call(caption, "OnMouseMove", new MouseEventArgs(MouseButtons.Left, 0, 40, 8, 0));
-        Assert.Equal(new System.Drawing.Point(270, 195), about.Location);
+        Cursor.Position = new System.Drawing.Point(40, 30);
+        Ui.Pump(() => Control.MousePosition == new System.Drawing.Point(40, 30));
+        Ui.Call(caption, "OnMouseDown", new MouseEventArgs(MouseButtons.Left, 1, 10, 0, 0));
+        Cursor.Position = new System.Drawing.Point(310, 230);
+        Ui.Pump(() => Control.MousePosition == new System.Drawing.Point(310, 230));
+        Ui.Call(caption, "OnMouseMove", new MouseEventArgs(MouseButtons.Left, 0, 280, 200, 0));
+        // The box moves as far as the pointer did, without jumping.
+        Assert.Equal(new System.Drawing.Point(280, 210), about.Location);
         about.Close();
     }
 }
