@@ -50,9 +50,12 @@ Partial Public Class MainForm
 
 
         ' An unregistered copy shows the registration form once; the program goes on when it closes.
+        ' Each dialog is disposed once it has returned: under Mono the finalizer of an undisposed
+        ' dialog detaches it from its owner, whose controls may have been finalized already.
         If Not IsRegistered() Then
             Dim registration As New RegistrationForm()
             registration.ShowDialog()
+            registration.Dispose()
         End If
 
         Try
@@ -75,6 +78,7 @@ Partial Public Class MainForm
             If Me.IsFirstLoad Then
                 Dim frm As frmTemplateSelection = New frmTemplateSelection(Me)
                 frm.ShowDialog()
+                frm.Dispose()
             End If
 
             ' Collapsing first turns Expand into a real state change, so Home is opened afresh
@@ -210,6 +214,7 @@ Partial Public Class MainForm
     Private Sub mnuTemplate_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles mnuTemplate.Click
         Dim frm As frmTemplateSelection = New frmTemplateSelection(Me)
         frm.ShowDialog()
+        frm.Dispose()
         UpdateSideMenu()
     End Sub
 
@@ -304,6 +309,7 @@ Partial Public Class MainForm
         ElseIf e.Button.Tag = "MyPages" Then
             Dim mypagesfrm As New SelectedPages(Me)
             mypagesfrm.ShowDialog()
+            mypagesfrm.Dispose()
             SetSelectedPages()
             UpdateSideMenu()
             XpTaskBoxHome.Collapse()
@@ -311,14 +317,17 @@ Partial Public Class MainForm
         ElseIf e.Button.Tag = "TemplateSelection" Then
             Dim frm As frmTemplateSelection = New frmTemplateSelection(Me)
             frm.ShowDialog()
+            frm.Dispose()
             UpdateSideMenu()
         ElseIf e.Button.Tag = "DownloadTemplates" Then
             SetDownlaodServerInfo()
             Dim downloadfrm As DownloadTemplatesForm = New DownloadTemplatesForm
             downloadfrm.ShowDialog()
+            downloadfrm.Dispose()
         ElseIf e.Button.Tag = "AboutMelreTra" Then
             Dim frmAbout As New AboutMelretra
             frmAbout.ShowDialog()
+            frmAbout.Dispose()
         ElseIf e.Button.Tag = "Help" Then
             ' "de" starts the German help program; any other culture starts the English one. Both
             ' paths are relative to the startup folder.
@@ -535,6 +544,7 @@ Partial Public Class MainForm
         SetDownlaodServerInfo()
         Dim downloadfrm As DownloadTemplatesForm = New DownloadTemplatesForm
         downloadfrm.ShowDialog()
+        downloadfrm.Dispose()
     End Sub
 
     ''' <summary>
@@ -633,6 +643,7 @@ Partial Public Class MainForm
     Private Sub mnuPageSelection_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles mnuPageSelection.Click
         Dim mypagesfrm As New SelectedPages(Me)
         mypagesfrm.ShowDialog()
+        mypagesfrm.Dispose()
         SetSelectedPages()
         UpdateSideMenu()
         XpTaskBoxHome.Collapse()
@@ -642,6 +653,7 @@ Partial Public Class MainForm
     Private Sub mnuAboutMelreTra_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles mnuAboutMelreTra.Click
         Dim frmAbout As New AboutMelretra
         frmAbout.ShowDialog()
+        frmAbout.Dispose()
     End Sub
 
     ''' <summary>
@@ -669,10 +681,11 @@ Partial Public Class MainForm
     Private Sub mnuChangePswd_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles mnuChangePswd.Click
         Dim frm As New ChangePasswordForm
         frm.ShowDialog()
+        frm.Dispose()
     End Sub
 
     ''' <summary>
-    ''' The upload thread is stopped before the message loop ends. Any exception from either call is
+    ''' A running upload ends before the message loop does. Any exception from either call is
     ''' ignored so closing always completes.
     ''' </summary>
     Private Sub MainForm_Closed(ByVal sender As Object, ByVal e As System.EventArgs)

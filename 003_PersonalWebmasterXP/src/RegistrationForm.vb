@@ -39,6 +39,7 @@ Partial Public Class RegistrationForm
         TestConnectionForm.ftpStr = servertxt.Text
         Dim frm As New TestConnectionForm(Me)
         frm.ShowDialog()
+        frm.Dispose()
     End Sub
 
 End Class

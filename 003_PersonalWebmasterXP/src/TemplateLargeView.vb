@@ -61,6 +61,7 @@ Public Class TemplateLargeView
         ' Shown modally, so this form and the selection form close only after the page selection
         ' returns.
         slf.ShowDialog()
+        slf.Dispose()
 
         Me.Close()
         frmtemplate.Close()

@@ -71,20 +71,18 @@ Partial Public Class Upload
             ftpBar.UploaDirectory(IO.Path.Combine(Application.StartupPath, "Data"), remote & "/Data")
             ftpBar.Disconnect()
             Report("The site was uploaded.", True)
-        Catch ex As ThreadAbortException
-            Report("The upload was stopped.", True)
         Catch ex As Exception
             Report("The upload failed: " & ex.Message, True)
         End Try
     End Sub
 
     ''' <summary>
-    ''' Stops a running upload.
+    ''' Lets a running upload end before the program does. It is not aborted: FtpProgressBar's Upload
+    ''' would report the abort, and under Mono go on with the next file, in a message box each.
     ''' </summary>
     Public Sub StopThread()
         If uploadThread IsNot Nothing AndAlso uploadThread.IsAlive Then
-            uploadThread.Abort()
-            uploadThread.Join(2000)
+            uploadThread.Join()
         End If
     End Sub
 

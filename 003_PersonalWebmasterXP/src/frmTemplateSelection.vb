@@ -34,6 +34,7 @@ Public Class frmTemplateSelection
         Dim templatePath As String = Me.categorypath + "\" + e.Filename
         Dim x As New TemplateLargeView(templatePath, Me)
         x.ShowDialog()
+        x.Dispose()
     End Sub
 
     Private Sub XpListView1_SelectedIndexChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles XpListViewPanel1.ListViewSelectedIndexChanged

@@ -134,6 +134,16 @@ Public Module Program
         End If
     End Sub
 
+    ''' <summary>
+    ''' Closes a form as its close box does: with a WM_CLOSE message that its loop dispatches (a form
+    ''' closed from a posted method lets the loop run on through what was posted meanwhile).
+    ''' </summary>
+    Public Sub CloseBox(ByVal form As Form)
+        Dim xplat As Type = GetType(Form).Assembly.GetType("System.Windows.Forms.XplatUI")
+        Dim close As Object = [Enum].ToObject(GetType(Form).Assembly.GetType("System.Windows.Forms.Msg"), &H10)
+        xplat.GetMethod("PostMessage", BindingFlags.NonPublic Or BindingFlags.Static, Nothing, New Type() {GetType(IntPtr), close.GetType(), GetType(IntPtr), GetType(IntPtr)}, Nothing).Invoke(Nothing, New Object() {form.Handle, close, IntPtr.Zero, IntPtr.Zero})
+    End Sub
+
     Public Function All(ByVal parent As Control) As IEnumerable(Of Control)
         Dim found As New List(Of Control)
         For Each child As Control In parent.Controls

@@ -51,7 +51,7 @@ Public Class StartTests
                                                   categories = CType(dialog, frmTemplateSelection).XpListViewPanel1.XpListView1.Items.Cast(Of ListViewItem)().Select(Function(i) i.Text).ToArray()
                                                   ChooseFirstTemplate(CType(dialog, frmTemplateSelection))
                                                   returned = True
-                                                  dialog.Close()
+                                                  CloseBox(dialog)
                                               ElseIf TypeOf dialog Is TemplateLargeView Then
                                                   ClickButton(dialog, "Zurück")
                                               End If

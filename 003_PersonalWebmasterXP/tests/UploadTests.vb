@@ -71,7 +71,7 @@ Public Class UploadTests
     End Sub
 
     <Fact>
-    Public Sub ClosingTheWindowStopsTheUploadAndAThemeRecoloursThePage()
+    Public Sub ClosingTheWindowLetsTheUploadEndAndAThemeRecoloursThePage()
         OnOwnThread(Sub()
                         Reset()
                         Dim main As MainForm = Start()
