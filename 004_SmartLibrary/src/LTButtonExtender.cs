@@ -249,12 +249,14 @@ namespace SmartLibrary
 			}
 
 			// The image position is updated separately from Generate because it is used at paint
-			// time, not baked into the cached state images. A zero-sized button is skipped.
+			// time, not baked into the cached state images, so the button is repainted once it is
+			// set. A zero-sized button is skipped.
 			if ((ioButton.Image != null) && (ixImageAlign[ioButton] != null) && (Themes[ioButton] != null) && (!ixInitializing) && (ioButton.Width > 0) && (ioButton.Height > 0))
 			{
 				LTImageAlignment lxTemp = (LTImageAlignment)ixImageAlign[ioButton];
 				lxTemp.Offset = (ixImageOffset[ioButton] != null) ? (Point)ixImageOffset[ioButton] : Point.Empty;
 				lxTemp.SetAlignment(ioButton.ImageAlign, ioButton.DisplayRectangle, ioButton.Image.Size);
+				ioButton.Refresh();
 			}
 		}
 
@@ -614,8 +616,9 @@ namespace SmartLibrary
 		}
 
 		/// <summary>
-		/// Properties set during initialisation skipped rendering, so every themed button is
-		/// generated once here, now that all values are in place.
+		/// Properties set during initialisation skipped rendering and resizing, so every themed
+		/// button is fitted to its theme's size limits, its image placed, and generated once here,
+		/// now that all values are in place.
 		/// </summary>
 		public void EndInit()
 		{
@@ -623,6 +626,7 @@ namespace SmartLibrary
 
 			foreach (DictionaryEntry de in this.ixThemes)
 			{
+				ioButton_Resize(de.Key, null);
 				Generate((Button)de.Key);
 			}
 		}
@@ -665,6 +669,7 @@ namespace SmartLibrary
 				// per-button override or Color.Empty / Point.Empty when none is stored. Any change
 				// to size, text, font, colour or offsets has to come through here, or the cached
 				// images go stale.
+				Image[] lxOldImages = (Image[])this.ixOffScreenImages[ioButton];
 				this.ixOffScreenImages[ioButton] = LTRenderEngine.DrawButton(
 					(LTThemeButton)ixThemes[ioButton],
 					ioButton,
@@ -677,6 +682,12 @@ namespace SmartLibrary
 					(ixDisabledForeColor[ioButton] != null)		? (Color)ixDisabledForeColor[ioButton]		: Color.Empty,
 					(ixTextOffset[ioButton] != null)			? (Point)ixTextOffset[ioButton]				: Point.Empty,
 					(ixTextVertical[ioButton] != null));
+
+				// The images they replace are released.
+				if (lxOldImages != null)
+					foreach (Image lxImage in lxOldImages)
+						if (lxImage != null)
+							lxImage.Dispose();
 
 				// The button is only clipped to a shape when the theme has path items and a
 				// non-zero base size, which also keeps the scaling below from dividing by zero.
@@ -735,8 +746,12 @@ namespace SmartLibrary
 					lxPath.FillMode = lxTheme.Path_FillMode;
 
 					// Setting the region clips both painting and mouse hit-testing to the scaled
-					// outline.
+					// outline. The path and the region it replaces are released.
+					Region lxOldRegion = ioButton.Region;
 					ioButton.Region = new Region(lxPath);
+					lxPath.Dispose();
+					if (lxOldRegion != null)
+						lxOldRegion.Dispose();
 				}
 
 				// Records the alignment the images were drawn with, so Paint can spot a TextAlign

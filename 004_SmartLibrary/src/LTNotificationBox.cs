@@ -48,6 +48,7 @@ namespace SmartLibrary
 		private Color ixForeColor;
 		private string ixText;
 		private ContentAlignment ixTextAlign;
+		private static Random ixRandom = new Random();
 		#endregion "VARIABLES"
 
 		#region "DISPOSE & INITIALIZE"
@@ -494,9 +495,8 @@ namespace SmartLibrary
 			ixNotify.EventMessageClicked += new LTEventHandler(ixNotify_EventMessageClicked);
 			ixNotify.Closed += new EventHandler(ixNotify_Closed);
 
-			// A new Random per call is seeded from the clock, so two boxes shown in quick
-			// succession can receive the same handle.
-			Random ixRandom = new Random();
+			// One Random for all boxes: a new one per call, seeded from the clock, would give two
+			// boxes shown in quick succession the same handle.
 			int ixHandle = ixRandom.Next();
 			ixNotify.Show(ixVisibleFor, ioPosition, ixFade, ixHandle);
 

@@ -121,12 +121,15 @@ public class ButtonExtenderTests
     public void InitialisationDefersDrawingAndRegenerateTakesEditedThemes()
     {
         LTThemeButton theme = Theme("Edited");
+        theme.Minimum_Width = 100;
         Ui.Project(theme);
         LTButtonExtender extender = new LTButtonExtender();
         extender.BeginInit();
         Button button = Themed(extender, "Edited", new Size(80, 30));
         extender.EndInit();
         Assert.Equal(Normal.ToArgb(), At(button));
+        // The theme's size limits hold from the end of the initialisation on.
+        Assert.Equal(100, button.Width);
         theme.Normal = new LTButtonState(Color.Lime, Color.Lime, Color.Lime, Color.Black);
         Ui.Project(theme);
         extender.Regenerate();

@@ -66,6 +66,33 @@ public class EditorTests
     }
 
     [Fact]
+    public void OnAFirstRunRemoveWithNoThemeSelectedDoesNothing()
+    {
+        var project = Ui.Project();
+        LTThemesEditorForm editor = new LTThemesEditorForm();
+        editor.DTEProject = project.Project;
+        editor.Show();
+        Ui.Call(editor, "MenuThemesRemove_Click", null, EventArgs.Empty);
+        Assert.Empty(Listed(editor));
+        editor.Dispose();
+    }
+
+    [Fact]
+    public void WithoutAProjectClosingWithYesSavesNothingAndKeepsTheStore()
+    {
+        Ui.Project(new LTThemeButton { Name = "Kept" });
+        LTThemesEditorForm editor = null;
+        Ui.WithDialogs(() =>
+        {
+            editor = new LTThemesEditorForm();
+            editor.DTEProject = null;
+            editor.Show();
+            editor.Close();
+        }, Ui.Click("Yes", "OK"));
+        Assert.NotNull(LTThemesLibrary.SharedThemesStore["Kept"]);
+    }
+
+    [Fact]
     public void ClosingWithYesSavesAndReloadsTheSharedStore()
     {
         var project = Ui.Project();

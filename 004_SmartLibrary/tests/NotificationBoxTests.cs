@@ -43,7 +43,9 @@ public class NotificationBoxTests
         Form form = Shown();
         Assert.Equal(new Point(50, 60), form.Location);
         Assert.True(Ui.Pump(() => form.Opacity >= 1.0));
-        form.Close();
+        // The close button closes the box and stops its close timer.
+        Ui.Call(form.Controls.OfType<PictureBox>().Single(p => p.Name == "PictureBoxClose"), "OnMouseUp", new MouseEventArgs(MouseButtons.Left, 1, 5, 5, 0));
+        Assert.False(((System.Timers.Timer)Ui.Field(form, "TimerClose")).Enabled);
     }
 
     [Fact]

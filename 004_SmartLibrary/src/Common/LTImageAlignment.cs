@@ -76,14 +76,14 @@ namespace SmartLibrary.Common
                     break;
                 case ContentAlignment.BottomRight:
                     ixImagePosition.X = ixDisplayArea.Width - ixImageSize.Width;
-                    ixImagePosition.Y = (ixDisplayArea.Height - ixImageSize.Height) - 1;
+                    ixImagePosition.Y = ixDisplayArea.Height - ixImageSize.Height;
                     break;
                 case ContentAlignment.MiddleCenter:
                     ixImagePosition.X = (ixDisplayArea.Width / 2) - (ixImageSize.Width / 2);
                     ixImagePosition.Y = (ixDisplayArea.Height / 2) - (ixImageSize.Height / 2);
                     break;
                 case ContentAlignment.MiddleLeft:
-                    ixImagePosition.X = 1;
+                    ixImagePosition.X = 0;
                     ixImagePosition.Y = (ixDisplayArea.Height / 2) - (ixImageSize.Height / 2);
                     break;
                 case ContentAlignment.MiddleRight:

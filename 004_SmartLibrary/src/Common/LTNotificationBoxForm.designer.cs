@@ -56,6 +56,11 @@ namespace SmartLibrary.Common
 			if (Disposing && (components != null)) {
 				components.Dispose();
 			}
+			// The timers belong to no container: stopped here, neither fires on the closed form.
+			if (Disposing) {
+				TimerClose.Dispose();
+				TimerFade.Dispose();
+			}
 			base.Dispose(Disposing);
 		}
 
@@ -207,8 +212,8 @@ namespace SmartLibrary.Common
 
 		protected override void OnPaint(System.Windows.Forms.PaintEventArgs e) {
 			if (ixTheme != null) {
-				TextureBrush texture = new TextureBrush(ixNotificationBoxImage, DisplayRectangle);
-				e.Graphics.FillRectangle(texture, 0, 0, this.Width, this.Height);
+				using (TextureBrush texture = new TextureBrush(ixNotificationBoxImage, DisplayRectangle))
+					e.Graphics.FillRectangle(texture, 0, 0, this.Width, this.Height);
 			}
 
 			base.OnPaint(e);

@@ -41,7 +41,7 @@ namespace SmartLibrary
 					string lFile = ioProject.Properties.Item("FullPath").Value.ToString() + "SmartLibrary.themes";
 					if (File.Exists(lFile))
 						using (Stream lStream = File.OpenRead(lFile))
-							lThemes = (LTIObjectCollection)new BinaryFormatter().Deserialize(lStream);
+							lThemes = (LTIObjectCollection)new BinaryFormatter { Binder = new LTThemesBinder() }.Deserialize(lStream);
 				}
 				else if (ioAssembly != null)
 				{

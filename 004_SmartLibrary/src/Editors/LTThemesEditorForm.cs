@@ -606,6 +606,7 @@ namespace SmartLibrary.Editors
 						lFStream = new FileStream(lSolutionFolder + "SmartLibrary.themes", FileMode.Open, FileAccess.Read);	
 
 						IFormatter lBinaryFormatter = new BinaryFormatter();
+						lBinaryFormatter.Binder = new LTThemesBinder();
 						ixThemes = (LTIObjectCollection)lBinaryFormatter.Deserialize(lFStream);
 
 						ixDTEProject.ProjectItems.Item("SmartLibrary.themes");
@@ -717,6 +718,13 @@ namespace SmartLibrary.Editors
 
 		private void MenuFileSave_Click(object ioSender, System.EventArgs ioEvent)
 		{
+			// without a project there is no folder to save the store in (the editor warned of it when it opened).
+			if(ixDTEProject == null)
+			{
+				MessageBox.Show("Unable to retrieve a reference to the project, the shared themes store was not saved!", "Warning !", MessageBoxButtons.OK, MessageBoxIcon.Warning);
+				return;
+			}
+
 			String lSolutionFolder = ixDTEProject.Properties.Item("FullPath").Value.ToString();
 
 			FileStream lFStream = null;
@@ -775,6 +783,8 @@ namespace SmartLibrary.Editors
 						
 						/* create a binary formatter to serialize the LTThemes object. */
 						IFormatter lBinaryFormatter = new BinaryFormatter();
+						// only themes: the file may come from someone else.
+						lBinaryFormatter.Binder = new LTThemesBinder();
 
 						/* read the data from the file into the object local variable. */
 						lThemes = (LTIObjectCollection)lBinaryFormatter.Deserialize(lFStream);
@@ -898,9 +908,13 @@ namespace SmartLibrary.Editors
 				MenuFileSave_Click(ioSender, ioEvent);
 
 				// Initialize the library and force it to recalculate the theme values
-				// and re-parse the theme namespace from the themes umbrella class.
-				LTThemesLibrary.ixIsInitialized = false;
-				LTThemesLibrary.Initialize(ixDTEProject, null);
+				// and re-parse the theme namespace from the themes umbrella class
+				// (without a project nothing was saved, and the store is kept).
+				if(ixDTEProject != null)
+				{
+					LTThemesLibrary.ixIsInitialized = false;
+					LTThemesLibrary.Initialize(ixDTEProject, null);
+				}
 			}
 		}
 
@@ -957,6 +971,12 @@ namespace SmartLibrary.Editors
 
 		private void MenuThemesRemove_Click(object ioSender, System.EventArgs ioEvent)
 		{
+			// nothing to remove until a theme is selected (on a first run the button is enabled with none).
+			if(ListViewThemes.SelectedItems.Count == 0)
+			{
+				return;
+			}
+
 			// de-reference the theme.
 			PropertyGridThemes.SelectedObject = null;
 

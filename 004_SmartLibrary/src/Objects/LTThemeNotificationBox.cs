@@ -341,6 +341,15 @@ namespace SmartLibrary.Objects
 
     #endregion
 
+    /// <summary>
+    /// A copy of the whole theme, of the same type; the images are shared, since the theme never
+    /// changes or disposes them.
+    /// </summary>
+    public override object Clone()
+    {
+      return this.MemberwiseClone();
+    }
+
   }
   #endregion
 
