@@ -19,8 +19,11 @@ Module Example
                          Try
                              If bar.Connect(args(0), args(2), args(3), CInt(args(1))) Then
                                  report("Uploading " & args(4))
-                                 bar.UploaDirectory(args(4), args(5), True)
-                                 report("Uploaded to " & args(5) & " (server " & bar.GetServerOS() & ")")
+                                 If bar.UploaDirectory(args(4), args(5), True) Then
+                                     report("Uploaded to " & args(5) & " (server " & bar.GetServerOS() & ")")
+                                 Else
+                                     report("Upload failed")
+                                 End If
                                  bar.Disconnect()
                              Else
                                  report("Login failed")

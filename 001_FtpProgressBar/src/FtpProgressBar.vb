@@ -26,6 +26,8 @@ Partial Public Class FtpProgressBar
 
             Connect = True
         Catch FtpError As FTPException
+            ' A refused login leaves no connection open, and IsConnected False.
+            Disconnect()
             MsgBox(FtpError.Message, MsgBoxStyle.Critical)
             Connect = False
         End Try
@@ -35,6 +37,7 @@ Partial Public Class FtpProgressBar
             ftp.QuitImmediately()
             ' Clearing the reference makes IsConnected return False.
             ftp = Nothing
+            Disconnect = True
         End If
 
     End Function
@@ -98,8 +101,8 @@ Partial Public Class FtpProgressBar
             Next
 
             ' With no matching entries this declares list(-1), which is an empty array, so callers
-            ' get a zero-length result. If listing fails, the function returns Nothing after the
-            ' message.
+            ' get a zero-length result. If listing fails (a folder that is not there), the function
+            ' returns an empty array too, after the message.
             Dim list(i - 1) As String
 
             i = 0
@@ -113,6 +116,7 @@ Partial Public Class FtpProgressBar
 
         Catch ex As Exception
             MsgBox(ex.Message)
+            Return New String() {}
         End Try
 
     End Function
@@ -163,6 +167,7 @@ Partial Public Class FtpProgressBar
 
         Catch ex As Exception
             MsgBox(ex.Message)
+            Return New String() {}
         End Try
 
 
@@ -296,9 +301,10 @@ Partial Public Class FtpProgressBar
         Dim myFile() As String
 
         'Upload Files in root directory
+        UploadDIR = True
         myFile = IO.Directory.GetFiles(localDir)
         For Each ui As String In myFile
-            Upload(ui, RemoteDir)
+            If Not Upload(ui, RemoteDir) Then UploadDIR = False
 
         Next
         Dim sub1 As String()
@@ -310,15 +316,18 @@ Partial Public Class FtpProgressBar
             MakeDir(myDirs(icount))
 
             sub1 = IO.Directory.GetFiles(s)
-            For Each ul In sub1
-                Upload(ul, myDirs(icount))
-            Next
+            ' A folder with folders of its own has its files uploaded by the recursive call below.
+            If IO.Directory.GetDirectories(s).Length = 0 Then
+                For Each ul In sub1
+                    If Not Upload(ul, myDirs(icount)) Then UploadDIR = False
+                Next
+            End If
 
             'Recursive Way
             Dim sublocalSubSirs() As String = IO.Directory.GetDirectories(s)
 
             If sublocalSubSirs.Length > 0 Then
-                UploadDIR(s, myDirs(icount))
+                If Not UploadDIR(s, myDirs(icount)) Then UploadDIR = False
             End If
             icount = icount + 1
         Next
@@ -385,10 +394,12 @@ Partial Public Class FtpProgressBar
         If WithCover = True Then
             Dim EndResult() As String = localDir.Split("\")
             RemoteDir = RemoteDir & "/" & EndResult(EndResult.Length - 1)
-            ftp.MkDir(RemoteDir)
-            UploadDIR(localDir, RemoteDir)
+            ' The folder may be there from an earlier upload: its files are then replaced. Else
+            ' listing it throws the server's error, as making it did.
+            If Not MakeDir(RemoteDir) Then ftp.DirDetails(RemoteDir)
+            UploaDirectory = UploadDIR(localDir, RemoteDir)
         Else
-            UploadDIR(localDir, RemoteDir)
+            UploaDirectory = UploadDIR(localDir, RemoteDir)
 
         End If
     End Function

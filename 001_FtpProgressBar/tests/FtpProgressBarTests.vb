@@ -38,6 +38,7 @@ Public Class FtpProgressBarTests
     <Fact>
     Public Sub BadLoginReturnsFalseAfterTheMessage()
         Assert.False(FtpServer.ClosingDialogs(Function() bar.Connect("127.0.0.1", "user", "wrong", server.Port)))
+        Assert.False(bar.IsConnected)
     End Sub
 
     <Fact>
@@ -73,6 +74,9 @@ Public Class FtpProgressBarTests
         Next
         Directory.CreateDirectory(Path.Combine(tpl, "Template/Includes"))
         Assert.Equal(7, Connected().GetDirectoryFilesCount("/tpl"))
+        ' A template without one of the folders is counted without it (after the server's message).
+        Directory.Delete(Path.Combine(tpl, "Data", "MemberImages"), True)
+        Assert.Equal(5, FtpServer.ClosingDialogs(Function() bar.GetDirectoryFilesCount("/tpl")))
     End Sub
 
     <Fact>
@@ -95,15 +99,22 @@ Public Class FtpProgressBarTests
 
     <Fact>
     Public Sub UploaDirectoryRecreatesTheTreeAndFillsTheBar()
-        Dim local As String = MakeTree("index.htm", "img/a.gif", "img/b.gif", "inc/lang/en.xml")
+        Dim local As String = MakeTree("index.htm", "img/a.gif", "img/b.gif", "inc/inc.css", "inc/lang/en.xml")
         Directory.CreateDirectory(Path.Combine(server.Root, "site"))
-        Connected().UploaDirectory(local, "/site", True)
+        Assert.True(Connected().UploaDirectory(local, "/site", True))
         Dim remote As String = Path.Combine(server.Root, "site", Path.GetFileName(local))
-        For Each f As String In {"index.htm", "img/a.gif", "img/b.gif", "inc/lang/en.xml"}
+        For Each f As String In {"index.htm", "img/a.gif", "img/b.gif", "inc/inc.css", "inc/lang/en.xml"}
             Assert.Equal(f, File.ReadAllText(Path.Combine(remote, f)))
         Next
-        Assert.Equal(4, Progress.BarMax)
-        Assert.Equal(4, Progress.BarValue)
+        Assert.Equal(5, Progress.BarMax)
+        Assert.Equal(5, Progress.BarValue)
+        ' Each file once, a folder with folders of its own included.
+        Assert.Equal(5, server.Stored(remote))
+
+        ' Again, into the folder the first upload made: the files are replaced.
+        File.WriteAllText(Path.Combine(local, "inc", "inc.css"), "changed")
+        Assert.True(bar.UploaDirectory(local, "/site", True))
+        Assert.Equal("changed", File.ReadAllText(Path.Combine(remote, "inc", "inc.css")))
     End Sub
 
     <Fact>
