@@ -29,7 +29,15 @@ class Example
         {
             optimizer.SpecialEffect = effect;
             string target = Path.Combine(output, effect + ".jpg");
-            optimizer.Optimize(source, target);
+            try
+            {
+                optimizer.Optimize(source, target);
+            }
+            catch (Exception e) // a missing file or one that is not an image
+            {
+                Console.Error.WriteLine(e.Message);
+                Environment.Exit(1);
+            }
             using (Image written = Image.FromFile(target))
                 Console.WriteLine("{0,-11} {1} ({2}x{3})", effect, target, written.Width, written.Height);
         }

@@ -76,7 +76,7 @@ namespace ZENRIVAN.OnlineImageOptimizer
 
         /// <summary>
         /// Each call rescales the current _Frame, so a second call starts from the frame already
-        /// resized by the first.
+        /// resized by the first, and releases the frame the first returned.
         /// </summary>
         public Image putInFrame()
         {
@@ -104,7 +104,10 @@ namespace ZENRIVAN.OnlineImageOptimizer
             ResizedFrameW = (int)(WidthMultiplierToResize * FrameImageW);
             ResizedFrameH = (int)(HeightMultiplierToResize * FrameImageH);
 
+            // The copy being replaced is released.
+            Bitmap oldFrame = _Frame;
             _Frame = new Bitmap(_Frame, ResizedFrameW, ResizedFrameH);
+            oldFrame.Dispose();
 
         }
 

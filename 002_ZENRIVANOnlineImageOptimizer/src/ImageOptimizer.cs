@@ -214,6 +214,7 @@ namespace ZENRIVAN.OnlineImageOptimizer
             // A new bitmap is always made, even at the same size, so the effects below never alter
             // sourceImage. Smaller images are never enlarged.
             Image img = new Bitmap(sourceImage, newWidth, newHeight);
+            Image resized = img;
             // SpecialEffect holds one value, so at most one of fade, frame or shadow is applied.
             if (this.SpecialEffect == eSpecialEffect.FadeAround)
             {
@@ -228,6 +229,11 @@ namespace ZENRIVAN.OnlineImageOptimizer
             if (this.SpecialEffect == eSpecialEffect.Shadow)
             {
                 img = Shadow(img);
+            }
+            // An effect works on a copy, so the resized bitmap it replaced is released.
+            if (img != resized)
+            {
+                resized.Dispose();
             }
             return img;
         }
@@ -258,6 +264,8 @@ namespace ZENRIVAN.OnlineImageOptimizer
                   Int16.Parse(frameWidth), Int32.Parse(framHeight));
 
             img2Return = IIF.putInFrame();
+            // The framer works on a copy of the frame.
+            frame.Dispose();
             return img2Return;
 
         }
@@ -287,6 +295,7 @@ namespace ZENRIVAN.OnlineImageOptimizer
                   Int16.Parse(frameWidth), Int32.Parse(framHeight));
 
             img2Return = IIF.putInFrame();
+            frame.Dispose();
             return img2Return;
 
         }

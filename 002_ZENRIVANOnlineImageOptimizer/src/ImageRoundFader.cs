@@ -91,7 +91,8 @@ namespace ZENRIVAN.OnlineImageOptimizer
                 Nearity = 1 - Math.Pow(
                     ((double)y) / ((double)FadeWidth),2);
                 upperLimit = ImageWidth - y;
-                x = y;
+                // The pixel on the top-left diagonal was faded with the left side already.
+                x = y + 1;
                 while (x < upperLimit)
                 {
                     SetColor(Nearity);

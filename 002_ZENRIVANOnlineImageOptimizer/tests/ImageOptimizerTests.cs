@@ -111,6 +111,8 @@ public class ImageOptimizerTests
         fader.FadeAround();
         Assert.Equal(Color.White.ToArgb(), fader.Picture.GetPixel(0, 50).ToArgb());
         Assert.Equal(Color.FromArgb(40, 80, 120).ToArgb(), fader.Picture.GetPixel(50, 50).ToArgb());
+        // The top-left diagonal is faded once, like its neighbour in the same column.
+        Assert.Equal(fader.Picture.GetPixel(2, 3).ToArgb(), fader.Picture.GetPixel(2, 2).ToArgb());
         Assert.Throws<ApplicationException>(() => fader.FadeAroundTo(Color.Black, 0, 10));
     }
 
