@@ -1,6 +1,6 @@
 // Stand-in for the Wilson XmlDbClient provider (not served by any registry): runs the simple SQL that 003's
-// TblPages sends (SELECT, INSERT, UPDATE on one table, with a DataTable.Select filter) against an XML file
-// through System.Data, writing changes back to the file.
+// TblPages sends (SELECT, INSERT, UPDATE on one table, with a DataTable.Select filter, values given in the text
+// or as @name parameters) against an XML file through System.Data, writing changes back to the file.
 using System;
 using System.Collections.Generic;
 using System.Data;
@@ -46,13 +46,17 @@ namespace Wilson.XmlDbClient
 
     public class XmlDbCommand : IDisposable
     {
-        private static readonly Regex select = new Regex(@"^\s*select\s+(?<cols>.*?)\s*from\s+(?<table>\w+)(\s+where\s+(?<where>.*?))?\s*$", RegexOptions.IgnoreCase | RegexOptions.Singleline);
+        private static readonly Regex select = new Regex(@"^\s*select\s+(?<cols>.+?)\s+from\s+(?<table>\w+)(\s+where\s+(?<where>.*?))?\s*$", RegexOptions.IgnoreCase | RegexOptions.Singleline);
         private static readonly Regex insert = new Regex(@"^\s*insert\s+into\s+(?<table>\w+)\s*\((?<cols>[^)]*)\)\s*values\s*\((?<vals>.*)\)\s*$", RegexOptions.IgnoreCase | RegexOptions.Singleline);
         private static readonly Regex update = new Regex(@"^\s*update\s+(?<table>\w+)\s+set\s+(?<set>.*?)(\s+where\s+(?<where>.*?))?\s*$", RegexOptions.IgnoreCase | RegexOptions.Singleline);
         private static readonly Regex value = new Regex(@"\s*('(?<text>(?:[^']|'')*)'|(?<text>[^,']*?))\s*(,|$)");
         private static readonly Regex assignment = new Regex(@"(?<col>\w+)\s*=\s*('(?<text>(?:[^']|'')*)'|(?<text>[^,']*?))\s*(,|$)");
+        private static readonly Regex parameter = new Regex(@"@\w+");
 
         public string CommandText { get; set; }
+
+        /// <summary>Values by name ("@Caption"), for the @names in CommandText.</summary>
+        public Dictionary<string, object> Parameters { get; } = new Dictionary<string, object>();
 
         public XmlDbConnection Connection { get; set; }
 
@@ -60,7 +64,8 @@ namespace Wilson.XmlDbClient
         public int ExecuteNonQuery()
         {
             DataSet data = Connection.Data;
-            Match m = insert.Match(CommandText);
+            string text = Bound();
+            Match m = insert.Match(text);
             if (m.Success)
             {
                 DataTable table = data.Tables[m.Groups["table"].Value] ?? data.Tables.Add(m.Groups["table"].Value);
@@ -77,7 +82,7 @@ namespace Wilson.XmlDbClient
                 Connection.Save();
                 return 1;
             }
-            m = update.Match(CommandText);
+            m = update.Match(text);
             if (!m.Success)
                 throw new InvalidOperationException("Unsupported command: " + CommandText);
             DataRow[] rows = Rows(data, m);
@@ -94,13 +99,19 @@ namespace Wilson.XmlDbClient
         /// <summary>Runs a SELECT; a missing table or no match gives an empty reader.</summary>
         public XmlDbDataReader ExecuteReader()
         {
-            Match m = select.Match(CommandText);
+            Match m = select.Match(Bound());
             if (!m.Success)
                 throw new InvalidOperationException("Unsupported command: " + CommandText);
             return new XmlDbDataReader(Rows(Connection.Data, m));
         }
 
         public void Dispose() { }
+
+        /// <summary>The command with each parameter written in as a quoted value, the form the statements above read.</summary>
+        private string Bound()
+        {
+            return parameter.Replace(CommandText, p => Parameters.ContainsKey(p.Value) ? "'" + Convert.ToString(Parameters[p.Value]).Replace("'", "''") + "'" : p.Value);
+        }
 
         private static DataRow[] Rows(DataSet data, Match m)
         {

@@ -38,11 +38,12 @@ Public Class ClientConnection
         Return bSuccess
       End If
       If bSuccess Then
-        ' The connection is closed only after a reply has been read.
+        ' The connection is closed after a reply has been read, or a failed send.
         bSuccess = ReadSrvFirstResponse()
         Disconnect()
         Return bSuccess
       Else
+        Disconnect()
         Return bSuccess
       End If
     Catch e As Exception
@@ -62,6 +63,7 @@ Public Class ClientConnection
         Disconnect()
         Return bSuccess
       Else
+        Disconnect()
         Return bSuccess
       End If
     Catch e As Exception
@@ -77,13 +79,14 @@ Public Class ClientConnection
     If iIsLoggedIn = vbLoggedIn Then
       bSuccess = SendRegMessage(message)
     End If
-    ' If connect or send fails, execution falls off the end, and the Boolean function returns
-    ' False.
+    ' If connect or send fails, execution falls off the end, closing what was opened, and the
+    ' Boolean function returns False.
     If bSuccess Then
       bSuccess = ReadSrvFirstResponse()
       Disconnect()
       Return bSuccess
     End If
+    Disconnect()
   End Function
   Public Function DownloadServerRequest(ByVal message As String) As Boolean
     Dim bSuccess As Boolean
@@ -99,6 +102,7 @@ Public Class ClientConnection
       Disconnect()
       Return bSuccess
     End If
+    Disconnect()
   End Function
   ''' <summary>
   ''' Returns False instead of throwing when the host cannot be reached.

@@ -29,6 +29,8 @@ Public Class FtpUtility
             ftp.TransferType = TransferType
             Return True
         Catch e As EnterpriseDT.Net.Ftp.FTPException
+            ' A refused login leaves no connection open, and IsConnected False.
+            Disconnect()
             MsgBox(e.Message, MsgBoxStyle.Critical, "Melretra Personal Edition 1.0")
             Return False
         End Try
@@ -38,6 +40,7 @@ Public Class FtpUtility
         If Me.IsConnected = True Then
             ftp.QuitImmediately()
             ftp = Nothing
+            Return True
         End If
 
     End Function
@@ -139,8 +142,9 @@ Public Class FtpUtility
         Dim counter As Integer = 0
         Dim Files() As String = System.IO.Directory.GetFiles(localDir)
         Dim i As String
+        UploadDIR = True
         For Each i In Files
-            Upload(i, RemoteDir)
+            If Not Upload(i, RemoteDir) Then UploadDIR = False
         Next
         Dim i2 As String
         For Each i2 In FtpDir
@@ -148,12 +152,15 @@ Public Class FtpUtility
             Dim Files2() As String = System.IO.Directory.GetFiles(i2)
 
             Dim i3 As String
-            For Each i3 In Files2
-                Upload(i3, NewDir(counter))
-            Next
             Dim DirectOnly() As String = System.IO.Directory.GetDirectories(i2)
+            ' A folder with folders of its own has its files uploaded by the recursive call below.
+            If DirectOnly.Length = 0 Then
+                For Each i3 In Files2
+                    If Not Upload(i3, NewDir(counter)) Then UploadDIR = False
+                Next
+            End If
             If DirectOnly.Length > 0 Then
-                UploadDIR(i2, NewDir(counter))
+                If Not UploadDIR(i2, NewDir(counter)) Then UploadDIR = False
             End If
             counter += 1
         Next

@@ -13,7 +13,7 @@ Module IconsMenuMain
     Public MenuSeperaterWidth As Integer = 1
     ''' <summary>
     ''' Color is a structure, so this copies SideBarColor once at start-up; later changes to
-    ''' SideBarColor do not reach separators.
+    ''' SideBarColor do not reach the separator line (a separator's sidebar takes SideBarColor).
     ''' </summary>
     Public MenuSeperaterColor As System.Drawing.Color = SideBarColor
     Public SelectedGradientLeft As System.Drawing.Color = System.Drawing.ColorTranslator.FromWin32(RGB(181, 190, 214))
@@ -49,52 +49,12 @@ Module IconsMenuMain
        New System.Drawing.Font("Arial", 8.5F)
 
     ''' <summary>
-    ''' The check frame and mark are drawn first. The background fill below covers the item bounds,
-    ''' so the icon is drawn again after it.
+    ''' The background fill covers the item bounds and the sidebar, so the icon, and then the check
+    ''' frame and mark, are drawn after it.
     ''' </summary>
     Public Sub DrawItems(ByVal EvDrawItems As System.Windows.Forms.DrawItemEventArgs, ByVal Mi As System.Windows.Forms.MenuItem, ByVal m_Icon As Icon)
 
         If (Not GetRealText(Mi) = "-") Then
-            If m_Icon IsNot Nothing Then
-                If Mi.Checked = False Then
-                    EvDrawItems.Graphics.DrawIcon(m_Icon, EvDrawItems.Bounds.Left + 2, EvDrawItems.Bounds.Top + 2)
-                Else
-                    EvDrawItems.Graphics.DrawIcon(m_Icon, EvDrawItems.Bounds.Left + 2, EvDrawItems.Bounds.Top + 2)
-                    Dim PenColor As Pen
-                    If Mi.Enabled = False Then
-                        PenColor = New Pen(Color.DarkGray)
-                    Else
-                        PenColor = New Pen(Color.Gray)
-                    End If
-                    ' These x values are absolute, not offset by Bounds.Left. They place the
-                    ' 20-pixel frame in the left sidebar column.
-                    EvDrawItems.Graphics.DrawRectangle(PenColor, 1, EvDrawItems.Bounds.Top, 20, 20)
-                    EvDrawItems.Graphics.DrawRectangle(PenColor, 3, EvDrawItems.Bounds.Top + 2, 16, 16)
-                End If
-            Else
-                If Mi.Checked = True Then
-                    Dim PenColor As Pen
-                    If Mi.Enabled = False Then
-                        PenColor = New Pen(Color.DarkGray)
-                    Else
-                        PenColor = New Pen(Color.Gray)
-                    End If
-                    EvDrawItems.Graphics.DrawRectangle(PenColor, 1, EvDrawItems.Bounds.Top, 20, 20)
-
-                    ' Three points form the tick: down-left from (15, top+6) to (8, top+13), then
-                    ' up to (5, top+10).
-                    Dim MyArray(2) As Point
-                    MyArray(0) = New Point(15, EvDrawItems.Bounds.Top + 6)
-                    MyArray(1) = New Point(8, EvDrawItems.Bounds.Top + 13)
-                    MyArray(2) = New Point(5, EvDrawItems.Bounds.Top + 10)
-                    If Mi.Enabled = True Then
-                        EvDrawItems.Graphics.DrawLines(New Pen(Color.Black), MyArray)
-                    Else
-                        EvDrawItems.Graphics.DrawLines(New Pen(Color.Gray), MyArray)
-                    End If
-                End If
-            End If
-
             Dim MyRect As Rectangle = EvDrawItems.Bounds
             MyRect.X += 1
             Dim brush As System.Drawing.Brush
@@ -116,17 +76,57 @@ Module IconsMenuMain
                 brush = New System.Drawing.SolidBrush(MenuBackColor)
                 EvDrawItems.Graphics.FillRectangle(brush, MyRect)
                 ' Paints the 20-pixel sidebar strip over the background fill.
-                EvDrawItems.Graphics.FillRectangle(New System.Drawing.SolidBrush(SideBarColor), 0, EvDrawItems.Bounds.Top, 20, EvDrawItems.Bounds.Height)
+                Using sideBar As New System.Drawing.SolidBrush(SideBarColor)
+                    EvDrawItems.Graphics.FillRectangle(sideBar, 0, EvDrawItems.Bounds.Top, 20, EvDrawItems.Bounds.Height)
+                End Using
                 If m_Icon IsNot Nothing Then
                     EvDrawItems.Graphics.DrawIcon(m_Icon, EvDrawItems.Bounds.Left + 3, EvDrawItems.Bounds.Top + 4)
                 End If
             End If
 
 
-            If DrawSelected Then
-                brush.Dispose()
-            End If
+            ' Both fills' brushes are released.
+            brush.Dispose()
             brush = Nothing
+
+            If m_Icon IsNot Nothing Then
+                If Mi.Checked = True Then
+                    Dim PenColor As Pen
+                    If Mi.Enabled = False Then
+                        PenColor = New Pen(Color.DarkGray)
+                    Else
+                        PenColor = New Pen(Color.Gray)
+                    End If
+                    ' These x values are absolute, not offset by Bounds.Left. They place the
+                    ' 20-pixel frame in the left sidebar column.
+                    EvDrawItems.Graphics.DrawRectangle(PenColor, 1, EvDrawItems.Bounds.Top, 20, 20)
+                    EvDrawItems.Graphics.DrawRectangle(PenColor, 3, EvDrawItems.Bounds.Top + 2, 16, 16)
+                    PenColor.Dispose()
+                End If
+            Else
+                If Mi.Checked = True Then
+                    Dim PenColor As Pen
+                    If Mi.Enabled = False Then
+                        PenColor = New Pen(Color.DarkGray)
+                    Else
+                        PenColor = New Pen(Color.Gray)
+                    End If
+                    EvDrawItems.Graphics.DrawRectangle(PenColor, 1, EvDrawItems.Bounds.Top, 20, 20)
+                    PenColor.Dispose()
+
+                    ' Three points form the tick: down-left from (15, top+6) to (8, top+13), then
+                    ' up to (5, top+10).
+                    Dim MyArray(2) As Point
+                    MyArray(0) = New Point(15, EvDrawItems.Bounds.Top + 6)
+                    MyArray(1) = New Point(8, EvDrawItems.Bounds.Top + 13)
+                    MyArray(2) = New Point(5, EvDrawItems.Bounds.Top + 10)
+                    If Mi.Enabled = True Then
+                        EvDrawItems.Graphics.DrawLines(Pens.Black, MyArray)
+                    Else
+                        EvDrawItems.Graphics.DrawLines(Pens.Gray, MyArray)
+                    End If
+                End If
+            End If
 
             Dim sf As New System.Drawing.StringFormat()
             sf.HotkeyPrefix = System.Drawing.Text.HotkeyPrefix.Show
@@ -151,7 +151,7 @@ Module IconsMenuMain
             EvDrawItems.Graphics.FillRectangle(New System.Drawing.SolidBrush(MenuSeperaterColor), 30, EvDrawItems.Bounds.Top, EvDrawItems.Bounds.Width, EvDrawItems.Bounds.Height)
 
             ' Draw the sidebar
-            EvDrawItems.Graphics.FillRectangle(New System.Drawing.SolidBrush(MenuSeperaterColor), 0, EvDrawItems.Bounds.Top, 20, EvDrawItems.Bounds.Height)
+            EvDrawItems.Graphics.FillRectangle(New System.Drawing.SolidBrush(SideBarColor), 0, EvDrawItems.Bounds.Top, 20, EvDrawItems.Bounds.Height)
         End If
     End Sub
 

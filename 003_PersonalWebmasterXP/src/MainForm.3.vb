@@ -187,9 +187,11 @@ Partial Public Class MainForm
 
     Private Sub mnuGerman_DrawItem(ByVal sender As Object, ByVal e As System.Windows.Forms.DrawItemEventArgs) Handles mnuGerman.DrawItem
         ' The icon file is loaded from the icons folder under the startup path on every redraw of
-        ' this item. A missing file makes the Icon constructor throw inside the draw handler.
+        ' this item, and released after it. A missing file makes the Icon constructor throw inside
+        ' the draw handler.
         Dim deutschtIcon As New System.Drawing.Icon(System.Windows.Forms.Application.StartupPath + "\icons\Gr.ico")
         iconsMenuMain.DrawItems(e, Me.mnuGerman, deutschtIcon)
+        deutschtIcon.Dispose()
     End Sub
 
 
@@ -201,6 +203,7 @@ Partial Public Class MainForm
         ' Same as the German item: Us.ico is read from disk on each DrawItem event.
         Dim enlgishIcon As New System.Drawing.Icon(System.Windows.Forms.Application.StartupPath + "\icons\Us.ico")
         iconsMenuMain.DrawItems(e, Me.mnuEnglish, enlgishIcon)
+        enlgishIcon.Dispose()
     End Sub
 
     Private Sub MenuItem3_MeasureItem(ByVal sender As Object, ByVal e As System.Windows.Forms.MeasureItemEventArgs) Handles MenuItem3.MeasureItem
@@ -339,8 +342,8 @@ Partial Public Class MainForm
 
 
             SetTheme(contrl, theme)
-            If TypeOf ctrl Is IXPLabelTheme Then
-                DirectCast(ctrl, IXPLabelTheme).SetLabelThems(theme)
+            If TypeOf contrl Is IXPLabelTheme Then
+                DirectCast(contrl, IXPLabelTheme).SetLabelThems(theme)
             End If
 
         Next

@@ -14,7 +14,11 @@ Public Class TblPages
         cn.ConnectionString = Application.StartupPath & "\Data\XML\file.xml"
         cm = cn.CreateCommand
         cn.Open()
-        cm.CommandText = "INSERT INTO Pages ( Name , Caption , Status ) VALUES ( '" & Name & "', '" & Caption & "' , '" & Status & "') "
+        ' The values go as parameters: a name the user typed may hold an apostrophe.
+        cm.CommandText = "INSERT INTO Pages ( Name , Caption , Status ) VALUES ( @Name, @Caption , @Status) "
+        cm.Parameters.Add("@Name", Name)
+        cm.Parameters.Add("@Caption", Caption)
+        cm.Parameters.Add("@Status", Status)
         cm.Connection = cn
         cm.ExecuteNonQuery()
         cn.Close()
@@ -23,7 +27,10 @@ Public Class TblPages
         cn.ConnectionString = Application.StartupPath & "\Data\XML\file.xml"
         cm = cn.CreateCommand
         cn.Open()
-        cm.CommandText = "Update Pages SET Caption = '" & Caption & "' , Status = '" & Status & "' Where Name = '" & Name & "' "
+        cm.CommandText = "Update Pages SET Caption = @Caption , Status = @Status Where Name = @Name "
+        cm.Parameters.Add("@Caption", Caption)
+        cm.Parameters.Add("@Status", Status)
+        cm.Parameters.Add("@Name", Name)
         cm.ExecuteNonQuery()
         cn.Close()
     End Function
@@ -59,7 +66,7 @@ Public Class TblPages
         cn.ConnectionString = Application.StartupPath & "\Data\XML\file.xml"
         cm = cn.CreateCommand
         cn.Open()
-        cm.CommandText = "Select From Pages where Name = '" & Name & "' "
+        cm.CommandText = "Select * From Pages where Name = '" & Name & "' "
         cm.Connection = cn
         Dim Dr As XmlDbDataReader = CType(cm.ExecuteReader, XmlDbDataReader)
         Dim Dn As Boolean = False

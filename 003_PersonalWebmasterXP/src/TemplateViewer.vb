@@ -69,12 +69,15 @@ Public Class TemplateViewer
     End Sub
     Private Sub UpdateDisplay()
         Dim pic As PictureBox
+        ' The old boxes are kept aside before the panel is cleared, to be disposed below.
+        Dim oldPictures(pnlPictures.Controls.Count - 1) As Control
+        pnlPictures.Controls.CopyTo(oldPictures, 0)
         pnlPictures.Controls.Clear()
         Dim im As NamedIMage
         Dim x, y
         y = Border
         x = Border
-        For Each cntl As Control In pnlPictures.Controls
+        For Each cntl As Control In oldPictures
             cntl.Dispose()
         Next
         For Each im In Images

@@ -50,11 +50,15 @@ Public Class TestConnectionForm
         Call UpdateActivityStatus("InitialMsg")
         LoadingPicture.Visible = True
         LoadingPicture.Refresh()
+        ' Disabled before the test's thread starts, so a second click starts no second test.
+        btnTest.Enabled = False
         Call StartThread()
     End Sub
     Public Sub StartThread()
         threadReadMsgs = New Thread(AddressOf CheckConnection)
         threadReadMsgs.Name = "ThreadRead"
+        ' A test still running when the form closes does not keep the program open.
+        threadReadMsgs.IsBackground = True
         bThreadRunning = True
         threadReadMsgs.Start()
     End Sub
@@ -71,53 +75,85 @@ Public Class TestConnectionForm
                 Thread.CurrentThread.CurrentUICulture = New CultureInfo("en")
             End If
             Call UpdateActivityStatus("PreparingConnection")
-            btnTest.Enabled = False
 
 
             Dim ftpCon As New FtpProgressBar.FtpProgressBar
             Call UpdateActivityStatus("Connecting")
+            ' The boxes are read on the form's own thread, like every control of the form here.
+            Dim server As String = Nothing, user As String = Nothing, password As String = Nothing, port As String = Nothing
+            OnUi(Sub()
+                     server = txtServer.Text
+                     user = txtUser.Text
+                     password = txtPassword.Text
+                     port = txtPort.Text
+                 End Sub)
             ' CInt throws on an empty or non-numeric port, which the Catch below reports as
             ' "Failure", just like a refused login.
-            If ftpCon.Connect(txtServer.Text, txtUser.Text, txtPassword.Text, CInt(txtPort.Text)) Then
-                Call UpdateActivityStatus("Success")
+            If ftpCon.Connect(server, user, password, CInt(port)) Then
                 ftpCon.Disconnect()
+                Call UpdateActivityStatus("Success")
                 ' The Cancel caption changes only after a successful test. After a failure it
                 ' keeps the Cancel text.
-                btnCancel.Text = resources.GetString("TestDone")
+                Dim done As String = resources.GetString("TestDone")
+                OnUi(Sub() btnCancel.Text = done)
             Else
                 Call UpdateActivityStatus("Failure")
             End If
 
             ' The Test button is enabled again on every exit path: success, failure or exception.
-            btnTest.Enabled = True
-            LoadingPicture.Visible = False
+            OnUi(Sub()
+                     btnTest.Enabled = True
+                     LoadingPicture.Visible = False
+                 End Sub)
         Catch ex As Exception
             Call UpdateActivityStatus("Failure")
-            LoadingPicture.Visible = False
-            btnTest.Enabled = True
+            OnUi(Sub()
+                     LoadingPicture.Visible = False
+                     btnTest.Enabled = True
+                 End Sub)
         End Try
 
     End Sub
 
     ''' <summary>
-    ''' An unknown key leaves the label text unchanged but still repaints it.
+    ''' An unknown key leaves the label text unchanged but still repaints it. The text is looked up
+    ''' in the calling thread's language and shown on the form's own thread.
     ''' </summary>
     Private Function UpdateActivityStatus(ByRef str As String)
+        Dim text As String = Nothing
         Select Case str
             Case "InitialMsg"
-                lblActivity.Text = resources.GetString("conLabel")
+                text = resources.GetString("conLabel")
             Case "PreparingConnection"
-                lblActivity.Text = resources.GetString("conLabelPreparing")
+                text = resources.GetString("conLabelPreparing")
             Case "Connecting"
-                lblActivity.Text = resources.GetString("conLabelConnecting")
+                text = resources.GetString("conLabelConnecting")
             Case "Success"
-                lblActivity.Text = resources.GetString("conLabelSuccess")
+                text = resources.GetString("conLabelSuccess")
             Case "Failure"
-                lblActivity.Text = resources.GetString("conLabelFailed")
+                text = resources.GetString("conLabelFailed")
         End Select
-        ' Refresh paints the label at once, so each step shows while the caller keeps working.
-        lblActivity.Refresh()
+        OnUi(Sub()
+                 If text IsNot Nothing Then lblActivity.Text = text
+                 ' Refresh paints the label at once, so each step shows while the caller keeps working.
+                 lblActivity.Refresh()
+             End Sub)
     End Function
+
+    ''' <summary>
+    ''' Changes the form's controls on the form's own thread: the test's thread calls it too, and
+    ''' the form may have been closed while the test ran (then nothing is changed).
+    ''' </summary>
+    Private Sub OnUi(ByVal change As MethodInvoker)
+        Try
+            If InvokeRequired Then
+                Invoke(change)
+            ElseIf Not IsDisposed Then
+                change()
+            End If
+        Catch ex As InvalidOperationException
+        End Try
+    End Sub
 
     Private Sub TestConnectionForm_Closing(ByVal sender As Object, ByVal e As System.ComponentModel.CancelEventArgs) Handles MyBase.Closing
     End Sub

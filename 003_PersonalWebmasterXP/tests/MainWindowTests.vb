@@ -49,6 +49,11 @@ Public Class MainWindowTests
                         Assert.Equal("Contents", main.mnuContents.Text)
                         Assert.Equal("Upload", main.XpTaskBoxUpload.HeaderText)
                         Assert.True(main.mnuEnglish.Checked)
+                        ' The checked item is drawn with its check frame in the sidebar.
+                        Using face As New Bitmap(120, 25), g As Graphics = Graphics.FromImage(face)
+                            Raise(main.mnuEnglish, "OnDrawItem", New DrawItemEventArgs(g, SystemFonts.MenuFont, New Rectangle(0, 0, 120, 25), 0, DrawItemState.None))
+                            Assert.Equal(Color.Gray.ToArgb(), face.GetPixel(1, 10).ToArgb())
+                        End Using
                         main.Close()
                     End Sub)
     End Sub

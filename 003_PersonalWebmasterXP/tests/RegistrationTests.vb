@@ -68,6 +68,7 @@ Public Class RegistrationTests
 
     <Fact>
     Public Sub TestConnectionTriesTheFtpServerOfTheRegistrationForm()
+        Try
         OnOwnThread(Sub()
                         Reset()
                         Dim registration As New RegistrationForm()
@@ -84,8 +85,14 @@ Public Class RegistrationTests
                                                                                            test.txtUser.Text = "user"
                                                                                            test.txtPassword.Text = attempt(0)
                                                                                            test.txtPort.Text = attempt(1)
+                                                                                           ' The test's thread must leave the form's controls to the form's thread (but for
+                                                                                           ' Mono's own message box on a refused login, which disables the other windows).
+                                                                                           Control.CheckForIllegalCrossThreadCalls = attempt(0) = "pass"
                                                                                            SetField(test, "threadReadMsgs", Nothing)
                                                                                            ClickButton(test, "Test")
+                                                                                           Dim started As Object = Field(test, "threadReadMsgs")
+                                                                                           ClickButton(test, "Test")
+                                                                                           If Field(test, "threadReadMsgs") IsNot started Then results.Add("a second test started")
                                                                                            Pump(Function() Field(test, "threadReadMsgs") IsNot Nothing AndAlso Not CType(Field(test, "threadReadMsgs"), Threading.Thread).IsAlive, 15000)
                                                                                            results.Add(test.lblActivity.Text & " / " & test.btnCancel.Text)
                                                                                        Next
@@ -100,6 +107,9 @@ Public Class RegistrationTests
                         registration.Dispose()
                         Assert.Equal(New String() {"127.0.0.1", "The connection succeeded. / Done", "The connection failed. / Done", "The connection failed. / Done"}, results.ToArray())
                     End Sub)
+        Finally
+            Control.CheckForIllegalCrossThreadCalls = False
+        End Try
     End Sub
 
     <Fact>

@@ -31,6 +31,14 @@ Public Class RulesTests
         Assert.True(pages.SelectRow("Links", caption, status))
         Assert.Equal(CheckState.Checked, status)
         Assert.False(pages.SelectRow("Nothing", caption, status))
+        ' A name with an apostrophe is saved as typed, on a new row and on one that is there.
+        pages.SaveRecord("News", "Ann's News", "SELECTED")
+        pages.SaveRecord("Services", "Bob's Services", "SELECTED")
+        Assert.True(pages.SelectRow("News", caption, status))
+        Assert.Equal("Ann's News", caption)
+        Assert.True(pages.SelectRow("Services", caption, status))
+        Assert.Equal("Bob's Services", caption)
+        pages.SaveRecord("Services", "Leistungen", "UNSELECTED")
 
         ' The typed DataSet reads back what the SQL wrote.
         Dim myds As MyXmlClass = MyXmlClass.CreatInstance()

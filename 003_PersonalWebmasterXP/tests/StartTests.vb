@@ -1,12 +1,16 @@
 Imports SteepValley.Windows.Forms
 
 Public Class StartTests
-    Private Shared Sub ChooseFirstTemplate(ByVal selection As frmTemplateSelection)
+    ''' <summary>Chooses the first template; True when rebuilding the thumbnails first (a new Spacing) disposed the boxes it replaced.</summary>
+    Private Shared Function ChooseFirstTemplate(ByVal selection As frmTemplateSelection) As Boolean
         Dim categories As XPListView = selection.XpListViewPanel1.XpListView1
         categories.Items(0).Selected = True
         Pump(Function() All(selection.templateViewer).OfType(Of PictureBox)().Any())
+        Dim replaced As PictureBox = All(selection.templateViewer).OfType(Of PictureBox)().First()
+        selection.templateViewer.Spacing = selection.templateViewer.Spacing
+        ChooseFirstTemplate = replaced.IsDisposed
         Raise(All(selection.templateViewer).OfType(Of PictureBox)().First(), "OnClick", EventArgs.Empty)
-    End Sub
+    End Function
 
     <Fact>
     Public Sub FirstRunChoosesATemplateThenItsPages()
@@ -16,11 +20,12 @@ Public Class StartTests
     Private Sub FirstRun()
         Reset(firstRun:=True)
         Dim categories As String() = Nothing
+        Dim replacedDisposed As Boolean = False
         Dim main As MainForm = Nothing
         WithDialogs(Sub() main = Start(), Sub(dialog)
                                               If TypeOf dialog Is frmTemplateSelection Then
                                                   categories = CType(dialog, frmTemplateSelection).XpListViewPanel1.XpListView1.Items.Cast(Of ListViewItem)().Select(Function(i) i.Text).ToArray()
-                                                  ChooseFirstTemplate(CType(dialog, frmTemplateSelection))
+                                                  replacedDisposed = ChooseFirstTemplate(CType(dialog, frmTemplateSelection))
                                               ElseIf TypeOf dialog Is TemplateLargeView Then
                                                   ClickButton(dialog, "Select")
                                               ElseIf TypeOf dialog Is SelectedPages Then
@@ -28,6 +33,7 @@ Public Class StartTests
                                               End If
                                           End Sub)
         Assert.Equal(New String() {"Business", "Personal"}, categories)
+        Assert.True(replacedDisposed)
         Assert.Equal("Business", Saved("ApplicationParameters", "TCategory"))
         Assert.Equal("Corporate", Saved("ApplicationParameters", "Template"))
         Assert.True(File.Exists(Path.Combine(Application.StartupPath, "Data", "MemberImages", "home.jpg")))

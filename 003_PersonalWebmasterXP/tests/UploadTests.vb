@@ -45,6 +45,15 @@ Public Class UploadTests
     End Sub
 
     <Fact>
+    Public Sub FtpUtilityLeavesNoConnectionAfterARefusedLogin()
+        OnOwnThread(Sub()
+                        Dim utility As New FtpUtility()
+                        WithDialogs(Sub() Assert.False(utility.Connect("127.0.0.1", "user", "wrong", servers.FtpPort)), Sub(dialog) ClickButton(dialog, "OK"))
+                        Assert.False(utility.IsConnected)
+                    End Sub)
+    End Sub
+
+    <Fact>
     Public Sub AWrongPasswordFailsAndWithoutTheTestDomainThereIsNoConnection()
         OnOwnThread(Sub()
                         Reset()
