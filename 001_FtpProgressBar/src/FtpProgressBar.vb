@@ -316,16 +316,15 @@ Partial Public Class FtpProgressBar
             MakeDir(myDirs(icount))
 
             sub1 = IO.Directory.GetFiles(s)
+            Dim sublocalSubSirs() As String = IO.Directory.GetDirectories(s)
             ' A folder with folders of its own has its files uploaded by the recursive call below.
-            If IO.Directory.GetDirectories(s).Length = 0 Then
+            If sublocalSubSirs.Length = 0 Then
                 For Each ul In sub1
                     If Not Upload(ul, myDirs(icount)) Then UploadDIR = False
                 Next
             End If
 
             'Recursive Way
-            Dim sublocalSubSirs() As String = IO.Directory.GetDirectories(s)
-
             If sublocalSubSirs.Length > 0 Then
                 If Not UploadDIR(s, myDirs(icount)) Then UploadDIR = False
             End If

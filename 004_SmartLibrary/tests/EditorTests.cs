@@ -66,18 +66,6 @@ public class EditorTests
     }
 
     [Fact]
-    public void OnAFirstRunRemoveWithNoThemeSelectedDoesNothing()
-    {
-        var project = Ui.Project();
-        LTThemesEditorForm editor = new LTThemesEditorForm();
-        editor.DTEProject = project.Project;
-        editor.Show();
-        Ui.Call(editor, "MenuThemesRemove_Click", null, EventArgs.Empty);
-        Assert.Empty(Listed(editor));
-        editor.Dispose();
-    }
-
-    [Fact]
     public void WithoutAProjectClosingWithYesSavesNothingAndKeepsTheStore()
     {
         Ui.Project(new LTThemeButton { Name = "Kept" });
@@ -99,6 +87,9 @@ public class EditorTests
         LTThemesEditorForm editor = new LTThemesEditorForm();
         editor.DTEProject = project.Project;
         editor.Show();
+        // On a first run Remove, with no theme selected, does nothing.
+        Ui.Call(editor, "MenuThemesRemove_Click", null, EventArgs.Empty);
+        Assert.Empty(Listed(editor));
         Ui.Call(editor, "MenuThemesAddRButton_Click", null, EventArgs.Empty);
         Ui.WithDialogs(() => editor.Close(), Ui.Click("Yes"));
         Assert.Equal(Listed(editor)[0], ((LTThemeButton)LTThemesLibrary.SharedThemesStore[0]).Name);
