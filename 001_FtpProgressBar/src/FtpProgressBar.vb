@@ -92,7 +92,6 @@ Partial Public Class FtpProgressBar
         Try
             Dim dir As Array = ftp.DirDetails(curDir)
             Dim j As Integer
-            Dim ua As String
             Dim i As Integer = 0
             For j = 0 To dir.Length - 1
                 If dir(j).Dir = False Then
@@ -124,19 +123,19 @@ Partial Public Class FtpProgressBar
         ' The count starts at one rather than zero. Example: 4 template files, 2 images and no
         ' others return 7.
         Dim totalFilesCount As Integer = 1
-        Dim FilesArry() As String
-        FilesArry = GetFilesInDir(dirPath & "/Template")
-        totalFilesCount = totalFilesCount + FilesArry.Length
-        FilesArry = GetFilesInDir(dirPath & "/Template/Images/")
-        totalFilesCount = totalFilesCount + FilesArry.Length
-        FilesArry = GetFilesInDir(dirPath & "/Template/Includes/")
-        totalFilesCount = totalFilesCount + FilesArry.Length
-        FilesArry = GetFilesInDir(dirPath & "/Template/Includes/Language")
-        totalFilesCount = totalFilesCount + FilesArry.Length
-        FilesArry = GetFilesInDir(dirPath & "/Data/XML")
-        totalFilesCount = totalFilesCount + FilesArry.Length
-        FilesArry = GetFilesInDir(dirPath & "/Data/MemberImages/")
-        totalFilesCount = totalFilesCount + FilesArry.Length
+        Dim FilesArray() As String
+        FilesArray = GetFilesInDir(dirPath & "/Template")
+        totalFilesCount = totalFilesCount + FilesArray.Length
+        FilesArray = GetFilesInDir(dirPath & "/Template/Images/")
+        totalFilesCount = totalFilesCount + FilesArray.Length
+        FilesArray = GetFilesInDir(dirPath & "/Template/Includes/")
+        totalFilesCount = totalFilesCount + FilesArray.Length
+        FilesArray = GetFilesInDir(dirPath & "/Template/Includes/Language")
+        totalFilesCount = totalFilesCount + FilesArray.Length
+        FilesArray = GetFilesInDir(dirPath & "/Data/XML")
+        totalFilesCount = totalFilesCount + FilesArray.Length
+        FilesArray = GetFilesInDir(dirPath & "/Data/MemberImages/")
+        totalFilesCount = totalFilesCount + FilesArray.Length
 
         Return totalFilesCount
 
@@ -145,7 +144,6 @@ Partial Public Class FtpProgressBar
         Try
             Dim dir As Array = ftp.DirDetails(curDir)
             Dim j As Integer
-            Dim ua As String
             Dim i As Integer = 0
             For j = 0 To dir.Length - 1
                 If dir(j).Dir = True Then
@@ -283,19 +281,17 @@ Partial Public Class FtpProgressBar
     End Property
 
     Dim Counter As Integer = 0
-    Dim icount As Integer = 0
     Private Function UploadDIR(ByVal localDir As String, ByVal RemoteDir As String) As Boolean
-        Dim myDirs() As String = IO.Directory.GetDirectories(localDir)
+        Dim remoteSubdirs() As String = IO.Directory.GetDirectories(localDir)
         Dim localSubdirs() As String = IO.Directory.GetDirectories(localDir)
-        ' myDirs holds the remote path of each local subfolder, at the same index as localSubdirs.
+        ' remoteSubdirs holds the remote path of each local subfolder, at the same index as localSubdirs.
         ' Example: localDir "C:\site" and RemoteDir "/www" turn "C:\site\img" into "/www\img",
         ' then "/www/img".
-        ReplaceAll(localDir, RemoteDir, myDirs)
+        ReplaceAll(localDir, RemoteDir, remoteSubdirs)
 
-        ReplaceAll("\", "/", myDirs)
-        ReplaceAll("//", "/", myDirs)
-        ' This local icount hides the field of the same name and must advance exactly once per
-        ' subfolder to keep both arrays aligned.
+        ReplaceAll("\", "/", remoteSubdirs)
+        ReplaceAll("//", "/", remoteSubdirs)
+        ' icount must advance exactly once per subfolder to keep both arrays aligned.
         Dim icount As Integer = 0
 
         Dim myFile() As String
@@ -307,26 +303,26 @@ Partial Public Class FtpProgressBar
             If Not Upload(ui, RemoteDir) Then UploadDIR = False
 
         Next
-        Dim sub1 As String()
+        Dim subdirFiles As String()
         Dim ul As String
 
-        'Loop Tloug Dir's Create Them and Upload the Files to Them
+        'Loop Through Dirs, Create Them and Upload the Files to Them
         For Each s As String In localSubdirs
 
-            MakeDir(myDirs(icount))
+            MakeDir(remoteSubdirs(icount))
 
-            sub1 = IO.Directory.GetFiles(s)
-            Dim sublocalSubSirs() As String = IO.Directory.GetDirectories(s)
+            subdirFiles = IO.Directory.GetFiles(s)
+            Dim sublocalSubDirs() As String = IO.Directory.GetDirectories(s)
             ' A folder with folders of its own has its files uploaded by the recursive call below.
-            If sublocalSubSirs.Length = 0 Then
-                For Each ul In sub1
-                    If Not Upload(ul, myDirs(icount)) Then UploadDIR = False
+            If sublocalSubDirs.Length = 0 Then
+                For Each ul In subdirFiles
+                    If Not Upload(ul, remoteSubdirs(icount)) Then UploadDIR = False
                 Next
             End If
 
             'Recursive Way
-            If sublocalSubSirs.Length > 0 Then
-                If Not UploadDIR(s, myDirs(icount)) Then UploadDIR = False
+            If sublocalSubDirs.Length > 0 Then
+                If Not UploadDIR(s, remoteSubdirs(icount)) Then UploadDIR = False
             End If
             icount = icount + 1
         Next
@@ -334,10 +330,8 @@ Partial Public Class FtpProgressBar
     End Function
 
     Function DownloadDIR(ByVal localDir As String, ByVal RemoteDir As String) As Boolean
-        Dim ua As String
         Dim myDirs() As String = Me.GetSubFoldersInDir(RemoteDir)
         Dim localSubdirs() As String = GetSubFoldersInDir(RemoteDir)
-        Dim icount As Integer = 0
 
         Dim myFiles() As String
 
