@@ -90,15 +90,15 @@ namespace ZENRIVAN.OnlineImageOptimizer
             int SourceImgH = _SourceImage.Height;
             int FrameImageW = _Frame.Width;
             int FrameImageH = _Frame.Height;
-            int HoleWidth = _FrameWidthBorder;
-            int HoleHeight = _FrameHeightBorder;
+            int BorderWidth = _FrameWidthBorder;
+            int BorderHeight = _FrameHeightBorder;
             int ResizedFrameW, ResizedFrameH;
 
             // Scales the frame so its inner hole matches the source. For example, with a 400 px
             // wide source, a 300 px frame and a 50 px border, the hole is 200 px, the multiplier
             // is 2.0 and the frame becomes 600 px wide.
-            double WidthMultiplierToResize = (double)SourceImgW / (FrameImageW - (2 * HoleWidth));
-            double HeightMultiplierToResize = (double)SourceImgH / (FrameImageH - (2 * HoleHeight));
+            double WidthMultiplierToResize = (double)SourceImgW / (FrameImageW - (2 * BorderWidth));
+            double HeightMultiplierToResize = (double)SourceImgH / (FrameImageH - (2 * BorderHeight));
 
             // The int cast truncates, so the hole can come out a pixel smaller than the source.
             ResizedFrameW = (int)(WidthMultiplierToResize * FrameImageW);
@@ -124,8 +124,8 @@ namespace ZENRIVAN.OnlineImageOptimizer
                 {
                     // Frame pixels under the source are replaced outright, alpha included, with no
                     // blending.
-                    Color FrameColor = _SourceImage.GetPixel(x, y);
-                    _Frame.SetPixel(xPosToStart + x, yPosToStart + y, FrameColor);
+                    Color SourceColor = _SourceImage.GetPixel(x, y);
+                    _Frame.SetPixel(xPosToStart + x, yPosToStart + y, SourceColor);
                 }
             }
         }

@@ -248,22 +248,22 @@ namespace ZENRIVAN.OnlineImageOptimizer
             // The resource keys are the enum name plus ".Height", ".Width" and ".Image", for
             // example "Frame1.Width". A missing key makes GetObject return null, and the ToString
             // call then throws.
-            System.Resources.ResourceManager crimson = new System.Resources.ResourceManager("OnlineImageOptimizer.FrameImages", typeof(ImageInFramer).Assembly);
+            System.Resources.ResourceManager frameResources = new System.Resources.ResourceManager("OnlineImageOptimizer.FrameImages", typeof(ImageInFramer).Assembly);
 
-            string framhHeightKeyName = frameName + ".Height";
+            string frameHeightKeyName = frameName + ".Height";
             string frameWidthKeyName = frameName + ".Width";
 
-            string framHeight = crimson.GetObject(framhHeightKeyName).ToString();
-            string frameWidth = crimson.GetObject(frameWidthKeyName).ToString();
+            string frameHeight = frameResources.GetObject(frameHeightKeyName).ToString();
+            string frameWidth = frameResources.GetObject(frameWidthKeyName).ToString();
 
-            frame = (Image)crimson.GetObject(frameName + ".Image");
+            frame = (Image)frameResources.GetObject(frameName + ".Image");
 
             // The border width is parsed as Int16, so a stored value above 32767 throws.
-            ImageInFramer IIF =
+            ImageInFramer framer =
                   new ImageInFramer((Bitmap)source, (Bitmap)frame,
-                  Int16.Parse(frameWidth), Int32.Parse(framHeight));
+                  Int16.Parse(frameWidth), Int32.Parse(frameHeight));
 
-            img2Return = IIF.putInFrame();
+            img2Return = framer.putInFrame();
             // The framer works on a copy of the frame.
             frame.Dispose();
             return img2Return;
@@ -278,23 +278,23 @@ namespace ZENRIVAN.OnlineImageOptimizer
             Image frame;
             Image img2Return;
 
-            string frameNumber = "Shadow";
+            string frameName = "Shadow";
 
-            System.Resources.ResourceManager crimson = new System.Resources.ResourceManager("OnlineImageOptimizer.FrameImages", typeof(ImageInFramer).Assembly);
+            System.Resources.ResourceManager frameResources = new System.Resources.ResourceManager("OnlineImageOptimizer.FrameImages", typeof(ImageInFramer).Assembly);
 
-            string framhHeightKeyName = frameNumber + ".Height";
-            string frameWidthKeyName = frameNumber + ".Width";
+            string frameHeightKeyName = frameName + ".Height";
+            string frameWidthKeyName = frameName + ".Width";
 
-            string framHeight = crimson.GetObject(framhHeightKeyName).ToString();
-            string frameWidth = crimson.GetObject(frameWidthKeyName).ToString();
+            string frameHeight = frameResources.GetObject(frameHeightKeyName).ToString();
+            string frameWidth = frameResources.GetObject(frameWidthKeyName).ToString();
 
-            frame = (Image)crimson.GetObject(frameNumber + ".Image");
+            frame = (Image)frameResources.GetObject(frameName + ".Image");
 
-            ImageInFramer IIF =
+            ImageInFramer framer =
                   new ImageInFramer((Bitmap)source, (Bitmap)frame,
-                  Int16.Parse(frameWidth), Int32.Parse(framHeight));
+                  Int16.Parse(frameWidth), Int32.Parse(frameHeight));
 
-            img2Return = IIF.putInFrame();
+            img2Return = framer.putInFrame();
             frame.Dispose();
             return img2Return;
 
@@ -303,10 +303,10 @@ namespace ZENRIVAN.OnlineImageOptimizer
         
         private Image FadeAroundImage(Image source, Color FadeColor, int fadeWidth)
         {
-            ImageRoundFader IRF = new ImageRoundFader((Bitmap)source);
+            ImageRoundFader fader = new ImageRoundFader((Bitmap)source);
             // Int32.MaxValue removes the pixel cap, so only the percentage limits the fade band.
-            IRF.FadeAroundTo(FadeColor, fadeWidth, Int32.MaxValue);
-            return IRF.Picture;
+            fader.FadeAroundTo(FadeColor, fadeWidth, Int32.MaxValue);
+            return fader.Picture;
 
         }
 
@@ -361,8 +361,7 @@ namespace ZENRIVAN.OnlineImageOptimizer
             // An empty upload yields an empty array rather than null or an exception.
             if (postedFile.ContentLength == 0)
             {
-                byte[] x = new byte[0];
-                return x;
+                return new byte[0];
             }
             Image originalImg = Image.FromStream(postedFile.InputStream);
             Image optimizedImg = this.Optimize(originalImg);

@@ -43,7 +43,7 @@ namespace ZENRIVAN.OnlineImageOptimizer
             // The fade band is this percent of the shorter side, rounded, then capped. A 400x300
             // image at 5% gives 15 px; with a cap of 30 it stays 15.
             FadeWidth =  System.Math.Min(
-                    Convert.ToInt32((double)FadeWidthPercent * (double)FadeWidth / 100d)
+                    Convert.ToInt32((double)FadeWidthPercent * FadeWidth / 100d)
                     , MaxFadeWidth);
 
             FadeToColor = FadeTo_Color;
@@ -56,7 +56,7 @@ namespace ZENRIVAN.OnlineImageOptimizer
                 // Blend strength falls off quadratically from 1 at the outer edge to 0 at
                 // FadeWidth. Halfway in, it is 0.75.
                 Nearity = 1 - Math.Pow(
-                    ((double)x) / ((double)FadeWidth),2);
+                    (double)x / FadeWidth,2);
                  // Each inner column is shortened by x at both ends, so the four bands meet along
                  // diagonals at the corners.
                  upperLimit = ImageHeight - x;
@@ -74,7 +74,7 @@ namespace ZENRIVAN.OnlineImageOptimizer
             {
                 // Here the distance from the right edge runs from FadeWidth down to 1, so the last
                 // column gets 1 - (1/FadeWidth)^2 rather than 1.
-                Nearity = 1 - Math.Pow(((double)(ImageWidth - x)) / ((double)FadeWidth), 2);
+                Nearity = 1 - Math.Pow((double)(ImageWidth - x) / FadeWidth, 2);
                 upperLimit = (ImageHeight - (ImageWidth - x)+1);
                 y = ImageWidth - x;
                 while (y < upperLimit)
@@ -89,7 +89,7 @@ namespace ZENRIVAN.OnlineImageOptimizer
             while (y < FadeWidth)
             {
                 Nearity = 1 - Math.Pow(
-                    ((double)y) / ((double)FadeWidth),2);
+                    (double)y / FadeWidth,2);
                 upperLimit = ImageWidth - y;
                 // The pixel on the top-left diagonal was faded with the left side already.
                 x = y + 1;
@@ -101,11 +101,11 @@ namespace ZENRIVAN.OnlineImageOptimizer
                 y++;
 
             }
-            //Fade buttom side
+            //Fade bottom side
             y = ImageHeight - FadeWidth;
             while (y < ImageHeight)
             {
-                Nearity = 1 - Math.Pow(((double)(ImageHeight - y)) / ((double)FadeWidth), 2);
+                Nearity = 1 - Math.Pow((double)(ImageHeight - y) / FadeWidth, 2);
                 upperLimit = ImageWidth - (ImageHeight - y);
                 x = ImageHeight - y;
                 while (x < upperLimit)
@@ -120,15 +120,15 @@ namespace ZENRIVAN.OnlineImageOptimizer
         {
             // Reads the fields x and y, so callers must set both before each call.
             CurrentPixel = Picture.GetPixel(x, y);
-            double xxx = 0;
+            double delta = 0;
             // new = current + Nearity * (target - current). For R = 100, target 255 and Nearity
             // 0.75, this gives 216 after the byte cast truncates.
-            xxx = Nearity * (FadeToColor.R - CurrentPixel.R);
-            byte NewR = (byte)(CurrentPixel.R + xxx);
-            xxx = Nearity * (FadeToColor.G - CurrentPixel.G);
-            byte NewG = (byte)(CurrentPixel.G + xxx);
-            xxx = Nearity * (FadeToColor.B - CurrentPixel.B);
-            byte NewB = (byte)(CurrentPixel.B + xxx);
+            delta = Nearity * (FadeToColor.R - CurrentPixel.R);
+            byte NewR = (byte)(CurrentPixel.R + delta);
+            delta = Nearity * (FadeToColor.G - CurrentPixel.G);
+            byte NewG = (byte)(CurrentPixel.G + delta);
+            delta = Nearity * (FadeToColor.B - CurrentPixel.B);
+            byte NewB = (byte)(CurrentPixel.B + delta);
             
             // The three-channel FromArgb makes the pixel fully opaque, so any source alpha is
             // dropped.
