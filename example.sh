@@ -1,5 +1,5 @@
 #!/bin/bash
-# Runs one library's example after building: bash example.sh FtpProgressBar|002|004
+# Runs one library's example after building: bash example.sh FtpProgressBar|ZENRIVAN.OnlineImageOptimizer|004
 # FtpProgressBar uploads a folder to a local FTP server (pyftpdlib on 127.0.0.1:2121, user "user", password "pass").
 set -e
 cd "$(dirname "$0")"
@@ -12,11 +12,11 @@ case "$1" in
     /usr/bin/python3 -m pyftpdlib -i 127.0.0.1 -p 2121 -w -u user -P pass -d "$root" 2>/dev/null & server=$!
     trap 'kill $server' EXIT
     sleep 1
-    gui FtpProgressBar/example/bin/Debug/FtpProgressBarExample.exe 127.0.0.1 2121 user pass "$PWD/002_ZENRIVANOnlineImageOptimizer/src" /
+    gui FtpProgressBar/example/bin/Debug/FtpProgressBarExample.exe 127.0.0.1 2121 user pass "$PWD/ZENRIVAN.OnlineImageOptimizer/src" /
     echo "uploaded into $root:"; find "$root" | head -20 ;;
-  002)
-    mono 002_ZENRIVANOnlineImageOptimizer/example/bin/Debug/ImageOptimizerExample.exe "${2:-$PWD/optimized}" $3 ;;
+  ZENRIVAN.OnlineImageOptimizer)
+    mono ZENRIVAN.OnlineImageOptimizer/example/bin/Debug/ImageOptimizerExample.exe "${2:-$PWD/optimized}" $3 ;;
   004)
     gui 004_SmartLibrary/example/bin/Debug/SmartLibraryExample.exe "$PWD/004_SmartLibrary/example" ;;
-  *) echo "usage: bash example.sh FtpProgressBar|002|004" >&2; exit 1 ;;
+  *) echo "usage: bash example.sh FtpProgressBar|ZENRIVAN.OnlineImageOptimizer|004" >&2; exit 1 ;;
 esac
