@@ -204,7 +204,7 @@ namespace SmartLibrary
 			// unknown name leaves the theme null, so the button stays registered but is drawn
 			// normally.
 			LTThemesLibrary.Initialize(null, Assembly.GetEntryAssembly());
-			Themes[ioButton] = (LTThemeButton)LTThemesLibrary.SharedThemesStore[(string)ioValue];
+			Themes[ioButton] = (LTThemeButton)LTThemesLibrary.SharedThemesStore[ioValue];
 
 			// While inside BeginInit/EndInit, rendering is left to EndInit, because other extender
 			// properties and the button's size may not be set yet.
@@ -671,7 +671,7 @@ namespace SmartLibrary
 				// images go stale.
 				Image[] lxOldImages = (Image[])this.ixOffScreenImages[ioButton];
 				this.ixOffScreenImages[ioButton] = LTRenderEngine.DrawButton(
-					(LTThemeButton)ixThemes[ioButton],
+					lxTheme,
 					ioButton,
 
 					// overrides

@@ -11,7 +11,7 @@ namespace SmartLibrary.Common
 		/// </summary>
 		private void LTNotificationBoxForm_MouseDown(object ioSender, MouseEventArgs ioEvent)
 		{
-			ixMmouseOffset = new System.Drawing.Point(Left - Control.MousePosition.X, Top - Control.MousePosition.Y);
+			ixMouseOffset = new System.Drawing.Point(Left - Control.MousePosition.X, Top - Control.MousePosition.Y);
 		}
 
 		/// <summary>

@@ -30,7 +30,7 @@ namespace SmartLibrary.Common
 		private System.ComponentModel.Container components = null;
 		private bool ixFade = true;
 		private bool ixOpen = true;
-		private System.Drawing.Point ixMmouseOffset;
+		private System.Drawing.Point ixMouseOffset;
 		private SmartLibrary.Common.LTEventHandler ixEventMessageClicked = null;
 		private int ixMessageID = -1;
 
@@ -279,7 +279,7 @@ namespace SmartLibrary.Common
 		private void LTNotificationBoxForm_MouseMove(object ioSender, System.Windows.Forms.MouseEventArgs ioEvent) {
 			if ((ioEvent.Button == System.Windows.Forms.MouseButtons.Left && !System.Windows.Forms.SystemInformation.MouseButtonsSwapped) || (ioEvent.Button == System.Windows.Forms.MouseButtons.Right && System.Windows.Forms.SystemInformation.MouseButtonsSwapped)) {
 				System.Drawing.Point ScreenMousePosition = System.Windows.Forms.Control.MousePosition;
-				ScreenMousePosition.Offset(ixMmouseOffset.X, ixMmouseOffset.Y);
+				ScreenMousePosition.Offset(ixMouseOffset.X, ixMouseOffset.Y);
 				Location = ScreenMousePosition;
 			}
 
@@ -346,7 +346,7 @@ namespace SmartLibrary.Common
 			if (ixEventMessageClicked != null) {
 				SmartLibrary.Common.LTEvent lEvent = new SmartLibrary.Common.LTEvent();
 				lEvent.ObjRef1 = ixMessageID;
-				lEvent.ObjRef2 = (object)ioEvent;
+				lEvent.ObjRef2 = ioEvent;
 				ixEventMessageClicked(ioSender, lEvent);
 			}
 		}

@@ -29,7 +29,7 @@ namespace SmartLibrary.Editors
 		private System.Windows.Forms.MenuItem MenuHelp;
 		private System.Windows.Forms.MenuItem MenuHelpAbout;
 		private System.Windows.Forms.ToolBar ToolBarMe;
-		private System.Windows.Forms.ImageList IimageListToolbar;
+		private System.Windows.Forms.ImageList ImageListToolbar;
 		private System.Windows.Forms.Panel PanelLeft;
 		private System.Windows.Forms.Panel PanelRight;
 		private System.Windows.Forms.Splitter SplitterMe;
@@ -95,7 +95,7 @@ namespace SmartLibrary.Editors
 
 		/* Declared Gloabal Variables */
 		private LTIObjectCollection ixThemes = new LTIObjectCollection();
-		string ixSelectedThemName = "";
+		string ixSelectedThemeName = "";
 		PictureBox ixSelectedDetail = null;
 		Project ixDTEProject = null;
 
@@ -162,7 +162,7 @@ namespace SmartLibrary.Editors
             this.ToolBarPreview = new System.Windows.Forms.ToolBarButton();
             this.ToolBarSep4 = new System.Windows.Forms.ToolBarButton();
             this.ToolBarRemove = new System.Windows.Forms.ToolBarButton();
-            this.IimageListToolbar = new System.Windows.Forms.ImageList(this.components);
+            this.ImageListToolbar = new System.Windows.Forms.ImageList(this.components);
             this.PanelLeft = new System.Windows.Forms.Panel();
             this.ListViewThemes = new System.Windows.Forms.ListView();
             this.ColumnHeaderIcon = new System.Windows.Forms.ColumnHeader();
@@ -334,7 +334,7 @@ namespace SmartLibrary.Editors
             this.ToolBarSep4,
             this.ToolBarRemove});
             this.ToolBarMe.DropDownArrows = true;
-            this.ToolBarMe.ImageList = this.IimageListToolbar;
+            this.ToolBarMe.ImageList = this.ImageListToolbar;
             this.ToolBarMe.Location = new System.Drawing.Point(0, 0);
             this.ToolBarMe.Name = "ToolBarMe";
             this.ToolBarMe.ShowToolTips = true;
@@ -387,12 +387,12 @@ namespace SmartLibrary.Editors
             this.ToolBarRemove.ImageIndex = 3;
             this.ToolBarRemove.Text = "Remove";
             // 
-            // IimageListToolbar
+            // ImageListToolbar
             // 
-            this.IimageListToolbar.ColorDepth = System.Windows.Forms.ColorDepth.Depth32Bit;
-            this.IimageListToolbar.ImageSize = new System.Drawing.Size(16, 16);
-            this.IimageListToolbar.ImageStream = ((System.Windows.Forms.ImageListStreamer)(resources.GetObject("IimageListToolbar.ImageStream")));
-            this.IimageListToolbar.TransparentColor = System.Drawing.Color.White;
+            this.ImageListToolbar.ColorDepth = System.Windows.Forms.ColorDepth.Depth32Bit;
+            this.ImageListToolbar.ImageSize = new System.Drawing.Size(16, 16);
+            this.ImageListToolbar.ImageStream = ((System.Windows.Forms.ImageListStreamer)(resources.GetObject("ImageListToolbar.ImageStream")));
+            this.ImageListToolbar.TransparentColor = System.Drawing.Color.White;
             // 
             // PanelLeft
             // 
@@ -415,7 +415,7 @@ namespace SmartLibrary.Editors
             this.ListViewThemes.Location = new System.Drawing.Point(0, 0);
             this.ListViewThemes.Name = "ListViewThemes";
             this.ListViewThemes.Size = new System.Drawing.Size(203, 415);
-            this.ListViewThemes.SmallImageList = this.IimageListToolbar;
+            this.ListViewThemes.SmallImageList = this.ImageListToolbar;
             this.ListViewThemes.TabIndex = 0;
             this.ListViewThemes.View = System.Windows.Forms.View.Details;
             this.ListViewThemes.SelectedIndexChanged += new System.EventHandler(this.ListViewThemes_SelectedIndexChanged);
@@ -997,7 +997,7 @@ namespace SmartLibrary.Editors
 
 		private void ListViewThemes_SelectedIndexChanged(object ioSender, System.EventArgs ioEvent)
 		{
-			/* set the ixSelectedThemName field */
+			/* set the ixSelectedThemeName field */
 			if(ListViewThemes.SelectedItems.Count == 1)
 			{
 				// select the theme and show it in the property grid.
@@ -1027,7 +1027,7 @@ namespace SmartLibrary.Editors
 				ToolBarRemove.Enabled = true;
 				ToolBarPreview.Enabled = true;
 				
-				ixSelectedThemName = ListViewThemes.SelectedItems[0].SubItems[1].Text;
+				ixSelectedThemeName = ListViewThemes.SelectedItems[0].SubItems[1].Text;
 			}
 			else
 			{
@@ -1047,7 +1047,7 @@ namespace SmartLibrary.Editors
 				}
 				ixSelectedDetail = null;
 
-				ixSelectedThemName = "";
+				ixSelectedThemeName = "";
 			}
 		}
 
@@ -1083,7 +1083,7 @@ namespace SmartLibrary.Editors
 		{
 			// verify the name of the theme, to avoid duplicate name that would mess the
 			// ListViewThemes selection.
-			if(ixSelectedThemName != (PropertyGridThemes.SelectedObject as LTIObject).Name)
+			if(ixSelectedThemeName != (PropertyGridThemes.SelectedObject as LTIObject).Name)
 			{
 
 				string lNewName = (PropertyGridThemes.SelectedObject as LTIObject).Name;
@@ -1107,15 +1107,15 @@ namespace SmartLibrary.Editors
 
 				if(lVerifier == 1)
 				{
-					ixSelectedThemName = (PropertyGridThemes.SelectedObject as LTIObject).Name;
-					ListViewThemes.SelectedItems[0].SubItems[1].Text = ixSelectedThemName;
+					ixSelectedThemeName = (PropertyGridThemes.SelectedObject as LTIObject).Name;
+					ListViewThemes.SelectedItems[0].SubItems[1].Text = ixSelectedThemeName;
 				}
 				else
 				{
 					// gets back here if there was more than one theme with the same name.
 					MessageBox.Show("Invalid theme name", "Warning !", MessageBoxButtons.OK, MessageBoxIcon.Warning);
 					
-					(PropertyGridThemes.SelectedObject as LTIObject).Name = ixSelectedThemName;
+					(PropertyGridThemes.SelectedObject as LTIObject).Name = ixSelectedThemeName;
 				}
 			}
 		}

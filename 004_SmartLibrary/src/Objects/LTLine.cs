@@ -4,7 +4,6 @@ namespace SmartLibrary.Objects
     using System;
     using System.Drawing;
     using System.Drawing.Drawing2D;
-    using SmartLibrary.Events;
     using System.ComponentModel;
     using System.ComponentModel.Design;
     #endregion - Namespaces -
