@@ -1,5 +1,5 @@
 #!/bin/bash
-# Runs one library's example after building: bash example.sh FtpProgressBar|ZENRIVAN.OnlineImageOptimizer|004
+# Runs one library's example after building: bash example.sh FtpProgressBar|ZENRIVAN.OnlineImageOptimizer|SmartLibrary
 # FtpProgressBar uploads a folder to a local FTP server (pyftpdlib on 127.0.0.1:2121, user "user", password "pass").
 set -e
 cd "$(dirname "$0")"
@@ -16,7 +16,7 @@ case "$1" in
     echo "uploaded into $root:"; find "$root" | head -20 ;;
   ZENRIVAN.OnlineImageOptimizer)
     mono ZENRIVAN.OnlineImageOptimizer/example/bin/Debug/ImageOptimizerExample.exe "${2:-$PWD/optimized}" $3 ;;
-  004)
-    gui 004_SmartLibrary/example/bin/Debug/SmartLibraryExample.exe "$PWD/004_SmartLibrary/example" ;;
-  *) echo "usage: bash example.sh FtpProgressBar|ZENRIVAN.OnlineImageOptimizer|004" >&2; exit 1 ;;
+  SmartLibrary)
+    gui SmartLibrary/example/bin/Debug/SmartLibraryExample.exe "$PWD/SmartLibrary/example" ;;
+  *) echo "usage: bash example.sh FtpProgressBar|ZENRIVAN.OnlineImageOptimizer|SmartLibrary" >&2; exit 1 ;;
 esac
