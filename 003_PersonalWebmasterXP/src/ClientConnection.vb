@@ -195,7 +195,7 @@ Public Class ClientConnection
         If inMsg.MessageType = "DownloadServerResponse" AndAlso inMsg.MessageData IsNot Nothing AndAlso inMsg.MessageData.Count >= 6 Then
           ClientConnection.objDownload.DownloadServerName = inMsg.MessageData.Item(0)
           ClientConnection.objDownload.DownloadUserName = inMsg.MessageData.Item(1)
-          ClientConnection.objDownload.DownloadPasswrod = inMsg.MessageData.Item(2)
+          ClientConnection.objDownload.DownloadPassword = inMsg.MessageData.Item(2)
           ClientConnection.objDownload.DownloadPort = inMsg.MessageData.Item(3)
           ClientConnection.objDownload.DownloadTemplateDir = inMsg.MessageData.Item(4)
           ClientConnection.objDownload.DownloadImageDir = inMsg.MessageData.Item(5)

@@ -6,7 +6,7 @@ Public Class DownloadParameters
 
     Private attDownloadServerName As String
     Private attDownloadUserName As String
-    Private attDownloadPasswrod As String
+    Private attDownloadPassword As String
     ''' <summary>
     ''' The port is kept as text, so callers must parse it to a number before they connect.
     ''' </summary>
@@ -39,13 +39,13 @@ Public Class DownloadParameters
     End Property
 
 
-    Public Property DownloadPasswrod() As String
+    Public Property DownloadPassword() As String
         Get
-            DownloadPasswrod = attDownloadPasswrod
+            DownloadPassword = attDownloadPassword
         End Get
 
         Set(ByVal Value As String)
-            attDownloadPasswrod = Value
+            attDownloadPassword = Value
         End Set
     End Property
 

@@ -4,5 +4,5 @@ Imports SteepValley.Windows.Forms.ThemedControls
 ''' A control whose labels follow the application theme.
 ''' </summary>
 Public Interface IXPLabelTheme
-    Sub SetLabelThems(ByVal theme As ThemeStyle)
+    Sub SetLabelThemes(ByVal theme As ThemeStyle)
 End Interface

@@ -10,18 +10,18 @@ Module IconsMenuMain
     Private colorTrans As System.Drawing.ColorTranslator
     Public SideBarColor As System.Drawing.Color = System.Drawing.Color.LightGray
     Public MenuBackColor As System.Drawing.Color = System.Drawing.ColorTranslator.FromWin32(RGB(255, 251, 247))
-    Public MenuSeperaterWidth As Integer = 1
+    Public MenuSeparatorWidth As Integer = 1
     ''' <summary>
     ''' Color is a structure, so this copies SideBarColor once at start-up; later changes to
     ''' SideBarColor do not reach the separator line (a separator's sidebar takes SideBarColor).
     ''' </summary>
-    Public MenuSeperaterColor As System.Drawing.Color = SideBarColor
+    Public MenuSeparatorColor As System.Drawing.Color = SideBarColor
     Public SelectedGradientLeft As System.Drawing.Color = System.Drawing.ColorTranslator.FromWin32(RGB(181, 190, 214))
     Public SelectedGradientRight As System.Drawing.Color = System.Drawing.ColorTranslator.FromWin32(RGB(181, 190, 214))
 
 
     ''' <summary>
-    ''' A plain "-" text marks a separator, whose height comes from MenuSeperaterWidth. The extra 25
+    ''' A plain "-" text marks a separator, whose height comes from MenuSeparatorWidth. The extra 25
     ''' matches the 25-pixel text offset in DrawItems; text measuring 80 gives a width of 105.
     ''' </summary>
     Public Sub MeasureItems(ByVal EvMeasureItem As System.Windows.Forms.MeasureItemEventArgs, ByVal Mi As System.Windows.Forms.MenuItem)
@@ -33,7 +33,7 @@ Module IconsMenuMain
         If (Not GetRealText(Mi) = "-") Then
             EvMeasureItem.ItemHeight = 25
         Else
-            EvMeasureItem.ItemHeight = MenuSeperaterWidth
+            EvMeasureItem.ItemHeight = MenuSeparatorWidth
         End If
         ' A 10000 layout width keeps normal menu text on a single line while it is measured.
         EvMeasureItem.ItemWidth = CInt(EvMeasureItem.Graphics.MeasureString(GetRealText(Mi), m_Font, 10000, sf).Width) + 25
@@ -148,7 +148,7 @@ Module IconsMenuMain
             ' The separator colour starts at x 30 and the sidebar covers 0 to 20. That leaves a
             ' background-coloured gap from 20 to 30.
             EvDrawItems.Graphics.FillRectangle(New System.Drawing.SolidBrush(MenuBackColor), 0, EvDrawItems.Bounds.Top, EvDrawItems.Bounds.Width, EvDrawItems.Bounds.Height)
-            EvDrawItems.Graphics.FillRectangle(New System.Drawing.SolidBrush(MenuSeperaterColor), 30, EvDrawItems.Bounds.Top, EvDrawItems.Bounds.Width, EvDrawItems.Bounds.Height)
+            EvDrawItems.Graphics.FillRectangle(New System.Drawing.SolidBrush(MenuSeparatorColor), 30, EvDrawItems.Bounds.Top, EvDrawItems.Bounds.Width, EvDrawItems.Bounds.Height)
 
             ' Draw the sidebar
             EvDrawItems.Graphics.FillRectangle(New System.Drawing.SolidBrush(SideBarColor), 0, EvDrawItems.Bounds.Top, 20, EvDrawItems.Bounds.Height)

@@ -15,9 +15,9 @@ Partial Public Class MainForm
         Me.mnuEnglish = New System.Windows.Forms.MenuItem
         Me.mnuAppearance = New System.Windows.Forms.MenuItem
         Me.mnuNormalAppearance = New System.Windows.Forms.MenuItem
-        Me.mnuHotStead = New System.Windows.Forms.MenuItem
-        Me.mnuMetalic = New System.Windows.Forms.MenuItem
-        Me.mnuUntheamed = New System.Windows.Forms.MenuItem
+        Me.mnuHomeStead = New System.Windows.Forms.MenuItem
+        Me.mnuMetallic = New System.Windows.Forms.MenuItem
+        Me.mnuUnthemed = New System.Windows.Forms.MenuItem
         Me.mnuWizard = New System.Windows.Forms.MenuItem
         Me.mnuTemplate = New System.Windows.Forms.MenuItem
         Me.mnuPageSelection = New System.Windows.Forms.MenuItem
@@ -30,11 +30,11 @@ Partial Public Class MainForm
         Me.tlbPrevious = New System.Windows.Forms.ToolBarButton
         Me.tlbNext = New System.Windows.Forms.ToolBarButton
         Me.tlbSaveContents = New System.Windows.Forms.ToolBarButton
-        Me.tblMyPages = New System.Windows.Forms.ToolBarButton
-        Me.tblTemplateSelection = New System.Windows.Forms.ToolBarButton
-        Me.tblDownloadMore = New System.Windows.Forms.ToolBarButton
-        Me.tblHelp = New System.Windows.Forms.ToolBarButton
-        Me.tblAboutMelreTra = New System.Windows.Forms.ToolBarButton
+        Me.tlbMyPages = New System.Windows.Forms.ToolBarButton
+        Me.tlbTemplateSelection = New System.Windows.Forms.ToolBarButton
+        Me.tlbDownloadMore = New System.Windows.Forms.ToolBarButton
+        Me.tlbHelp = New System.Windows.Forms.ToolBarButton
+        Me.tlbAboutMelreTra = New System.Windows.Forms.ToolBarButton
         Me.NormalColorImageList = New System.Windows.Forms.ImageList(Me.components)
         Me.ImageList1 = New System.Windows.Forms.ImageList(Me.components)
         Me.XpOutlookPane1 = New SteepValley.Windows.Forms.XPOutlookPane
@@ -119,7 +119,7 @@ Partial Public Class MainForm
         'mnuAppearance
         '
         Me.mnuAppearance.Index = 1
-        Me.mnuAppearance.MenuItems.AddRange(New System.Windows.Forms.MenuItem() {Me.mnuNormalAppearance, Me.mnuHotStead, Me.mnuMetalic, Me.mnuUntheamed})
+        Me.mnuAppearance.MenuItems.AddRange(New System.Windows.Forms.MenuItem() {Me.mnuNormalAppearance, Me.mnuHomeStead, Me.mnuMetallic, Me.mnuUnthemed})
         Me.mnuAppearance.OwnerDraw = True
         Me.mnuAppearance.Text = "Appearance"
         '
@@ -129,23 +129,23 @@ Partial Public Class MainForm
         Me.mnuNormalAppearance.OwnerDraw = True
         Me.mnuNormalAppearance.Text = "NormalColor"
         '
-        'mnuHotStead
+        'mnuHomeStead
         '
-        Me.mnuHotStead.Index = 1
-        Me.mnuHotStead.OwnerDraw = True
-        Me.mnuHotStead.Text = "HomeStead"
+        Me.mnuHomeStead.Index = 1
+        Me.mnuHomeStead.OwnerDraw = True
+        Me.mnuHomeStead.Text = "HomeStead"
         '
-        'mnuMetalic
+        'mnuMetallic
         '
-        Me.mnuMetalic.Index = 2
-        Me.mnuMetalic.OwnerDraw = True
-        Me.mnuMetalic.Text = "Metallic"
+        Me.mnuMetallic.Index = 2
+        Me.mnuMetallic.OwnerDraw = True
+        Me.mnuMetallic.Text = "Metallic"
         '
-        'mnuUntheamed
+        'mnuUnthemed
         '
-        Me.mnuUntheamed.Index = 3
-        Me.mnuUntheamed.OwnerDraw = True
-        Me.mnuUntheamed.Text = "Unthemed"
+        Me.mnuUnthemed.Index = 3
+        Me.mnuUnthemed.OwnerDraw = True
+        Me.mnuUnthemed.Text = "Unthemed"
         '
         'mnuWizard
         '
@@ -200,7 +200,7 @@ Partial Public Class MainForm
         '
         'ToolBar1
         '
-        Me.ToolBar1.Buttons.AddRange(New System.Windows.Forms.ToolBarButton() {Me.tlbPrevious, Me.tlbNext, Me.tlbSaveContents, Me.tblMyPages, Me.tblTemplateSelection, Me.tblDownloadMore, Me.tblHelp, Me.tblAboutMelreTra})
+        Me.ToolBar1.Buttons.AddRange(New System.Windows.Forms.ToolBarButton() {Me.tlbPrevious, Me.tlbNext, Me.tlbSaveContents, Me.tlbMyPages, Me.tlbTemplateSelection, Me.tlbDownloadMore, Me.tlbHelp, Me.tlbAboutMelreTra})
         Me.ToolBar1.ButtonSize = New System.Drawing.Size(32, 32)
         Me.ToolBar1.DropDownArrows = True
         Me.ToolBar1.Font = New System.Drawing.Font("Arial", 8.25!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
@@ -228,30 +228,30 @@ Partial Public Class MainForm
         Me.tlbSaveContents.ImageIndex = 2
         Me.tlbSaveContents.Tag = "SaveContents"
         '
-        'tblMyPages
+        'tlbMyPages
         '
-        Me.tblMyPages.ImageIndex = 3
-        Me.tblMyPages.Tag = "MyPages"
+        Me.tlbMyPages.ImageIndex = 3
+        Me.tlbMyPages.Tag = "MyPages"
         '
-        'tblTemplateSelection
+        'tlbTemplateSelection
         '
-        Me.tblTemplateSelection.ImageIndex = 4
-        Me.tblTemplateSelection.Tag = "TemplateSelection"
+        Me.tlbTemplateSelection.ImageIndex = 4
+        Me.tlbTemplateSelection.Tag = "TemplateSelection"
         '
-        'tblDownloadMore
+        'tlbDownloadMore
         '
-        Me.tblDownloadMore.ImageIndex = 5
-        Me.tblDownloadMore.Tag = "DownloadTemplates"
+        Me.tlbDownloadMore.ImageIndex = 5
+        Me.tlbDownloadMore.Tag = "DownloadTemplates"
         '
-        'tblHelp
+        'tlbHelp
         '
-        Me.tblHelp.ImageIndex = 6
-        Me.tblHelp.Tag = "Help"
+        Me.tlbHelp.ImageIndex = 6
+        Me.tlbHelp.Tag = "Help"
         '
-        'tblAboutMelreTra
+        'tlbAboutMelreTra
         '
-        Me.tblAboutMelreTra.ImageIndex = 7
-        Me.tblAboutMelreTra.Tag = "AboutMelreTra"
+        Me.tlbAboutMelreTra.ImageIndex = 7
+        Me.tlbAboutMelreTra.Tag = "AboutMelreTra"
         '
         'NormalColorImageList
         '

@@ -10,9 +10,9 @@ Partial Public Class MainForm
 
     Friend WithEvents mnuAppearance As System.Windows.Forms.MenuItem
     Friend WithEvents mnuNormalAppearance As System.Windows.Forms.MenuItem
-    Friend WithEvents mnuHotStead As System.Windows.Forms.MenuItem
-    Friend WithEvents mnuMetalic As System.Windows.Forms.MenuItem
-    Friend WithEvents mnuUntheamed As System.Windows.Forms.MenuItem
+    Friend WithEvents mnuHomeStead As System.Windows.Forms.MenuItem
+    Friend WithEvents mnuMetallic As System.Windows.Forms.MenuItem
+    Friend WithEvents mnuUnthemed As System.Windows.Forms.MenuItem
     Friend WithEvents XpTaskBoxContactUS As SteepValley.Windows.Forms.ThemedControls.XPTaskBox
     Friend WithEvents XpTaskBoxServices As SteepValley.Windows.Forms.ThemedControls.XPTaskBox
     Friend WithEvents XpTaskBoxHome As SteepValley.Windows.Forms.ThemedControls.XPTaskBox
@@ -117,28 +117,28 @@ Partial Public Class MainForm
         iconsMenuMain.DrawItems(e, Me.mnuNormalAppearance, Nothing)
     End Sub
 
-    Private Sub mnuHotStead_MeasureItem(ByVal sender As Object, ByVal e As System.Windows.Forms.MeasureItemEventArgs)
-        iconsMenuMain.MeasureItems(e, Me.mnuHotStead)
+    Private Sub mnuHomeStead_MeasureItem(ByVal sender As Object, ByVal e As System.Windows.Forms.MeasureItemEventArgs)
+        iconsMenuMain.MeasureItems(e, Me.mnuHomeStead)
     End Sub
 
-    Private Sub mnuHotStead_DrawItem(ByVal sender As Object, ByVal e As System.Windows.Forms.DrawItemEventArgs)
-        iconsMenuMain.DrawItems(e, Me.mnuHotStead, Nothing)
+    Private Sub mnuHomeStead_DrawItem(ByVal sender As Object, ByVal e As System.Windows.Forms.DrawItemEventArgs)
+        iconsMenuMain.DrawItems(e, Me.mnuHomeStead, Nothing)
     End Sub
 
-    Private Sub mnuMetalic_MeasureItem(ByVal sender As Object, ByVal e As System.Windows.Forms.MeasureItemEventArgs)
-        iconsMenuMain.MeasureItems(e, Me.mnuMetalic)
+    Private Sub mnuMetallic_MeasureItem(ByVal sender As Object, ByVal e As System.Windows.Forms.MeasureItemEventArgs)
+        iconsMenuMain.MeasureItems(e, Me.mnuMetallic)
     End Sub
 
-    Private Sub mnuMetalic_DrawItem(ByVal sender As Object, ByVal e As System.Windows.Forms.DrawItemEventArgs)
-        iconsMenuMain.DrawItems(e, Me.mnuMetalic, Nothing)
+    Private Sub mnuMetallic_DrawItem(ByVal sender As Object, ByVal e As System.Windows.Forms.DrawItemEventArgs)
+        iconsMenuMain.DrawItems(e, Me.mnuMetallic, Nothing)
     End Sub
 
-    Private Sub mnuUntheamed_MeasureItem(ByVal sender As Object, ByVal e As System.Windows.Forms.MeasureItemEventArgs)
-        iconsMenuMain.MeasureItems(e, Me.mnuUntheamed)
+    Private Sub mnuUnthemed_MeasureItem(ByVal sender As Object, ByVal e As System.Windows.Forms.MeasureItemEventArgs)
+        iconsMenuMain.MeasureItems(e, Me.mnuUnthemed)
     End Sub
 
-    Private Sub mnuUntheamed_DrawItem(ByVal sender As Object, ByVal e As System.Windows.Forms.DrawItemEventArgs)
-        iconsMenuMain.DrawItems(e, Me.mnuUntheamed, Nothing)
+    Private Sub mnuUnthemed_DrawItem(ByVal sender As Object, ByVal e As System.Windows.Forms.DrawItemEventArgs)
+        iconsMenuMain.DrawItems(e, Me.mnuUnthemed, Nothing)
     End Sub
 
     Private Sub mnuWizard_MeasureItem(ByVal sender As Object, ByVal e As System.Windows.Forms.MeasureItemEventArgs) Handles mnuWizard.MeasureItem
@@ -161,7 +161,7 @@ Partial Public Class MainForm
         iconsMenuMain.MeasureItems(e, Me.mnuPageSelection)
     End Sub
 
-    Private Sub mnuPageSelection1_DrawItem(ByVal sender As Object, ByVal e As System.Windows.Forms.DrawItemEventArgs) Handles mnuPageSelection.DrawItem
+    Private Sub mnuPageSelection_DrawItem(ByVal sender As Object, ByVal e As System.Windows.Forms.DrawItemEventArgs) Handles mnuPageSelection.DrawItem
         iconsMenuMain.DrawItems(e, Me.mnuPageSelection, Nothing)
     End Sub
 
@@ -189,9 +189,9 @@ Partial Public Class MainForm
         ' The icon file is loaded from the icons folder under the startup path on every redraw of
         ' this item, and released after it. A missing file makes the Icon constructor throw inside
         ' the draw handler.
-        Dim deutschtIcon As New System.Drawing.Icon(System.Windows.Forms.Application.StartupPath + "\icons\Gr.ico")
-        iconsMenuMain.DrawItems(e, Me.mnuGerman, deutschtIcon)
-        deutschtIcon.Dispose()
+        Dim germanIcon As New System.Drawing.Icon(System.Windows.Forms.Application.StartupPath + "\icons\Gr.ico")
+        iconsMenuMain.DrawItems(e, Me.mnuGerman, germanIcon)
+        germanIcon.Dispose()
     End Sub
 
 
@@ -201,9 +201,9 @@ Partial Public Class MainForm
 
     Private Sub mnuEnglish_DrawItem(ByVal sender As Object, ByVal e As System.Windows.Forms.DrawItemEventArgs) Handles mnuEnglish.DrawItem
         ' Same as the German item: Us.ico is read from disk on each DrawItem event.
-        Dim enlgishIcon As New System.Drawing.Icon(System.Windows.Forms.Application.StartupPath + "\icons\Us.ico")
-        iconsMenuMain.DrawItems(e, Me.mnuEnglish, enlgishIcon)
-        enlgishIcon.Dispose()
+        Dim englishIcon As New System.Drawing.Icon(System.Windows.Forms.Application.StartupPath + "\icons\Us.ico")
+        iconsMenuMain.DrawItems(e, Me.mnuEnglish, englishIcon)
+        englishIcon.Dispose()
     End Sub
 
     Private Sub MenuItem3_MeasureItem(ByVal sender As Object, ByVal e As System.Windows.Forms.MeasureItemEventArgs) Handles MenuItem3.MeasureItem
@@ -245,7 +245,7 @@ Partial Public Class MainForm
     ''' <summary>
     ''' Runs on the Expanded event of every box, despite its name, so one box is open at a time and
     ''' Next and Previous can move on. The AboutUs and AppParameters events also reach
-    ''' lnkAbouUSView_Click and xpTaskBoxAppParameters_Expanded, so expanding either box both
+    ''' lnkAboutUsView_Click and xpTaskBoxAppParameters_Expanded, so expanding either box both
     ''' collapses the others and swaps the pane content.
     ''' </summary>
     Private Sub XpTaskBox_Collapsed(ByVal sender As Object, ByVal e As System.EventArgs) Handles XpTaskBoxAboutUs.Expanded, xpTaskBoxAppParameters.Expanded, XpTaskBoxHome.Expanded, XpTaskBoxServices.Expanded, XpTaskBoxContactUS.Expanded, XpTaskBoxGuestBook.Expanded, XpTaskBoxGallery.Expanded, XpTaskBoxUpload.Expanded
@@ -343,7 +343,7 @@ Partial Public Class MainForm
 
             SetTheme(contrl, theme)
             If TypeOf contrl Is IXPLabelTheme Then
-                DirectCast(contrl, IXPLabelTheme).SetLabelThems(theme)
+                DirectCast(contrl, IXPLabelTheme).SetLabelThemes(theme)
             End If
 
         Next
@@ -553,7 +553,7 @@ Partial Public Class MainForm
     ''' Also handles XpTaskBoxAboutUs.Expanded, so expanding the About box shows the About page view
     ''' directly.
     ''' </summary>
-    Private Sub lnkAbouUSView_Click(ByVal sender As Object, ByVal e As EventArgs) Handles lnkAboutView.Click, lnkAboutView.LinkClicked, XpTaskBoxAboutUs.Expanded
+    Private Sub lnkAboutUsView_Click(ByVal sender As Object, ByVal e As EventArgs) Handles lnkAboutView.Click, lnkAboutView.LinkClicked, XpTaskBoxAboutUs.Expanded
         For Each contrl As Control In Me.XpOutlookPane2.Controls
             If contrl IsNot CType(Me.XpOutlookPane2.CaptionControl, Control) Then
                 contrl.Hide()
@@ -569,7 +569,7 @@ Partial Public Class MainForm
         Me.XpOutlookPane2.Controls.Add(ctl)
         isImagePage = False
     End Sub
-    Private Sub lnkAbouUSContents_Click(ByVal sender As Object, ByVal e As EventArgs) Handles lnkAboutContents.Click, lnkAboutContents.LinkClicked
+    Private Sub lnkAboutUsContents_Click(ByVal sender As Object, ByVal e As EventArgs) Handles lnkAboutContents.Click, lnkAboutContents.LinkClicked
         For Each contrl As Control In Me.XpOutlookPane2.Controls
             If contrl IsNot CType(Me.XpOutlookPane2.CaptionControl, Control) Then
                 contrl.Hide()
@@ -583,7 +583,7 @@ Partial Public Class MainForm
         Me.XpOutlookPane2.Controls.Add(g)
         isImagePage = False
     End Sub
-    Private Sub lnkAbouUSImage_Click(ByVal sender As Object, ByVal e As EventArgs) Handles lnkAboutImage.Click, lnkAboutImage.LinkClicked
+    Private Sub lnkAboutUsImage_Click(ByVal sender As Object, ByVal e As EventArgs) Handles lnkAboutImage.Click, lnkAboutImage.LinkClicked
         For Each contrl As Control In Me.XpOutlookPane2.Controls
             If contrl IsNot CType(Me.XpOutlookPane2.CaptionControl, Control) Then
                 contrl.Hide()

@@ -159,14 +159,14 @@ Partial Public Class MainForm
 
         If Not setOriginal Then
             mnuNormalAppearance.Text = res.GetString("mnuNormalAppearance.Text")
-            mnuMetalic.Text = res.GetString("mnuMetalic.Text")
-            mnuHotStead.Text = res.GetString("mnuHotStead.Text")
-            mnuUntheamed.Text = res.GetString("mnuUntheamed.Text")
+            mnuMetallic.Text = res.GetString("mnuMetallic.Text")
+            mnuHomeStead.Text = res.GetString("mnuHomeStead.Text")
+            mnuUnthemed.Text = res.GetString("mnuUnthemed.Text")
         Else
             mnuNormalAppearance.Text = "NormalColor"
-            mnuMetalic.Text = "Metallic"
-            mnuHotStead.Text = "HomeStead"
-            mnuUntheamed.Text = "Unthemed"
+            mnuMetallic.Text = "Metallic"
+            mnuHomeStead.Text = "HomeStead"
+            mnuUnthemed.Text = "Unthemed"
         End If
     End Sub
 
@@ -320,7 +320,7 @@ Partial Public Class MainForm
             frm.Dispose()
             UpdateSideMenu()
         ElseIf e.Button.Tag = "DownloadTemplates" Then
-            SetDownlaodServerInfo()
+            SetDownloadServerInfo()
             Dim downloadfrm As DownloadTemplatesForm = New DownloadTemplatesForm
             downloadfrm.ShowDialog()
             downloadfrm.Dispose()
@@ -485,11 +485,11 @@ Partial Public Class MainForm
 
         ' Toolbar tooltips copy the menu texts, so they must be set after those texts are loaded.
         tlbSaveContents.ToolTipText = mnuSaveContents.Text
-        tblHelp.ToolTipText = mnuHelp.Text
-        tblMyPages.ToolTipText = mnuPageSelection.Text
-        tblTemplateSelection.ToolTipText = mnuTemplate.Text
-        tblDownloadMore.ToolTipText = MenuItem1.Text
-        tblAboutMelreTra.ToolTipText = mnuAboutMelreTra.Text
+        tlbHelp.ToolTipText = mnuHelp.Text
+        tlbMyPages.ToolTipText = mnuPageSelection.Text
+        tlbTemplateSelection.ToolTipText = mnuTemplate.Text
+        tlbDownloadMore.ToolTipText = MenuItem1.Text
+        tlbAboutMelreTra.ToolTipText = mnuAboutMelreTra.Text
     End Sub
 
     Private Sub UpdateSideMenu()
@@ -515,7 +515,7 @@ Partial Public Class MainForm
 
     ''' <summary>
     ''' Shared so other forms read the server details without a MainForm reference. They are filled
-    ''' by SetDownlaodServerInfo.
+    ''' by SetDownloadServerInfo.
     ''' </summary>
     Public Shared downloadServer As String
     Public Shared downloadUser As String
@@ -527,12 +527,12 @@ Partial Public Class MainForm
     ''' Fetches once per run: only while downloadServer is empty, and Nothing counts as empty in VB.
     ''' If the request fails, all fields stay empty and the next call asks again.
     ''' </summary>
-    Private Sub SetDownlaodServerInfo()
+    Private Sub SetDownloadServerInfo()
         If downloadServer = "" Then
             If clientController.clientReq.DownloadServerRequest() Then
                 downloadServer = ClientConnection.objDownload.DownloadServerName
                 downloadUser = ClientConnection.objDownload.DownloadUserName
-                downloadPassword = ClientConnection.objDownload.DownloadPasswrod
+                downloadPassword = ClientConnection.objDownload.DownloadPassword
                 downloadPort = ClientConnection.objDownload.DownloadPort
                 downloadTemplateDir = ClientConnection.objDownload.DownloadTemplateDir
                 downloadImageDir = ClientConnection.objDownload.DownloadImageDir
@@ -541,7 +541,7 @@ Partial Public Class MainForm
     End Sub
 
     Private Sub MenuItem1_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MenuItem1.Click
-        SetDownlaodServerInfo()
+        SetDownloadServerInfo()
         Dim downloadfrm As DownloadTemplatesForm = New DownloadTemplatesForm
         downloadfrm.ShowDialog()
         downloadfrm.Dispose()

@@ -26,7 +26,7 @@ Partial Public Class MainForm
         MyBase.New()
         InitializeComponent()
 
-        myds = MyXmlClass.CreatInstance()
+        myds = MyXmlClass.CreateInstance()
         toolTipText = New ToolTip(components)
         clientController = New ClientMessageController()
         imagePageCtl = New ctlPageImage()
@@ -55,15 +55,15 @@ Partial Public Class MainForm
         AddHandler mnuNormalAppearance.Click, AddressOf mnuAppearance_Click
         AddHandler mnuNormalAppearance.MeasureItem, AddressOf mnuNormalAppearance_MeasureItem
         AddHandler mnuNormalAppearance.DrawItem, AddressOf mnuNormalAppearance_DrawItem
-        AddHandler mnuHotStead.Click, AddressOf mnuAppearance_Click
-        AddHandler mnuHotStead.MeasureItem, AddressOf mnuHotStead_MeasureItem
-        AddHandler mnuHotStead.DrawItem, AddressOf mnuHotStead_DrawItem
-        AddHandler mnuMetalic.Click, AddressOf mnuAppearance_Click
-        AddHandler mnuMetalic.MeasureItem, AddressOf mnuMetalic_MeasureItem
-        AddHandler mnuMetalic.DrawItem, AddressOf mnuMetalic_DrawItem
-        AddHandler mnuUntheamed.Click, AddressOf mnuAppearance_Click
-        AddHandler mnuUntheamed.MeasureItem, AddressOf mnuUntheamed_MeasureItem
-        AddHandler mnuUntheamed.DrawItem, AddressOf mnuUntheamed_DrawItem
+        AddHandler mnuHomeStead.Click, AddressOf mnuAppearance_Click
+        AddHandler mnuHomeStead.MeasureItem, AddressOf mnuHomeStead_MeasureItem
+        AddHandler mnuHomeStead.DrawItem, AddressOf mnuHomeStead_DrawItem
+        AddHandler mnuMetallic.Click, AddressOf mnuAppearance_Click
+        AddHandler mnuMetallic.MeasureItem, AddressOf mnuMetallic_MeasureItem
+        AddHandler mnuMetallic.DrawItem, AddressOf mnuMetallic_DrawItem
+        AddHandler mnuUnthemed.Click, AddressOf mnuAppearance_Click
+        AddHandler mnuUnthemed.MeasureItem, AddressOf mnuUnthemed_MeasureItem
+        AddHandler mnuUnthemed.DrawItem, AddressOf mnuUnthemed_DrawItem
         AddHandler XpTaskBoxGallery.Expanded, AddressOf xpTaskBoxGallery_Expanded
         AddHandler lnkHomeView.Click, AddressOf lnkHomeView_Click
         AddHandler lnkHomeView.LinkClicked, AddressOf lnkHomeView_Click
@@ -110,11 +110,11 @@ Partial Public Class MainForm
     Friend WithEvents XpTaskBoxUpload As SteepValley.Windows.Forms.ThemedControls.XPTaskBoxSpecial
     Friend WithEvents mnuPageSelection As System.Windows.Forms.MenuItem
     Friend WithEvents tlbSaveContents As System.Windows.Forms.ToolBarButton
-    Friend WithEvents tblMyPages As System.Windows.Forms.ToolBarButton
-    Friend WithEvents tblTemplateSelection As System.Windows.Forms.ToolBarButton
-    Friend WithEvents tblDownloadMore As System.Windows.Forms.ToolBarButton
-    Friend WithEvents tblHelp As System.Windows.Forms.ToolBarButton
-    Friend WithEvents tblAboutMelreTra As System.Windows.Forms.ToolBarButton
+    Friend WithEvents tlbMyPages As System.Windows.Forms.ToolBarButton
+    Friend WithEvents tlbTemplateSelection As System.Windows.Forms.ToolBarButton
+    Friend WithEvents tlbDownloadMore As System.Windows.Forms.ToolBarButton
+    Friend WithEvents tlbHelp As System.Windows.Forms.ToolBarButton
+    Friend WithEvents tlbAboutMelreTra As System.Windows.Forms.ToolBarButton
     Friend WithEvents mnuHelp As System.Windows.Forms.MenuItem
     Friend WithEvents mnuSubHelp As System.Windows.Forms.MenuItem
     Friend WithEvents mnuAboutMelreTra As System.Windows.Forms.MenuItem

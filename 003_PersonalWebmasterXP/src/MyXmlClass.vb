@@ -7,14 +7,14 @@ Public Class MyXmlClass
     Public Shared MyXmlObject As MyXmlClass
     Public DB As PersonalWebMasterDS
     ''' <summary>
-    ''' Private so the only way to get the object is CreatInstance, which keeps every caller on the
+    ''' Private so the only way to get the object is CreateInstance, which keeps every caller on the
     ''' same dataset.
     ''' </summary>
     Private Sub New()
         DB = New PersonalWebMasterDS()
     End Sub
 
-    Public Shared Function CreatInstance() As MyXmlClass
+    Public Shared Function CreateInstance() As MyXmlClass
 
         If MyXmlObject Is Nothing Then
             MyXmlObject = New MyXmlClass()
@@ -187,7 +187,7 @@ Public Class MyXmlClass
         End Try
 
     End Sub
-    Public Sub DletePicture(ByVal albumName, ByVal Picname)
+    Public Sub DeletePicture(ByVal albumName, ByVal Picname)
         Dim rows As DataRow() = DB.Pictures.Select("AlbumFK > 0")
 
         Dim myRow As DataRow

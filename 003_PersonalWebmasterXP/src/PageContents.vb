@@ -15,7 +15,7 @@ Public Class PageContents
         lblPage = New Label With {.Font = New Font("Verdana", 8.25!, FontStyle.Bold), .Location = New Point(16, 36), .Size = New Size(420, 18)}
         Controls.Add(lblPage)
         Dim y As Integer = 64
-        Dim data As DataTable = MyXmlClass.CreatInstance().DB.Tables(table)
+        Dim data As DataTable = MyXmlClass.CreateInstance().DB.Tables(table)
         For Each column As String In columns
             Controls.Add(New Label With {.Text = column, .Location = New Point(16, y + 3), .Size = New Size(80, 18)})
             Dim field As Control

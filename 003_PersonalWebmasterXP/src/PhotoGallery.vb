@@ -6,7 +6,7 @@ Imports ZENRIVAN.OnlineImageOptimizer
 ''' </summary>
 Partial Public Class PhotoGallery
     Private Shared instance As PhotoGallery
-    Private myds As MyXmlClass = MyXmlClass.CreatInstance()
+    Private myds As MyXmlClass = MyXmlClass.CreateInstance()
 
     Public Const Shown As String = "VISIBLE"
     Public Const Hidden As String = "HIDDEN"
@@ -32,7 +32,7 @@ Partial Public Class PhotoGallery
     Private Sub PhotoGallery_VisibleChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles Me.Load, Me.VisibleChanged
         If Me.Visible Then
             ' The data may have been reloaded since the page was last shown.
-            myds = MyXmlClass.CreatInstance()
+            myds = MyXmlClass.CreateInstance()
             ShowAlbums(Album)
         End If
     End Sub
@@ -139,7 +139,7 @@ Partial Public Class PhotoGallery
 
     Private Sub btnDeletePicture_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnDeletePicture.Click
         If Picture Is Nothing Then Return
-        myds.DletePicture(Album, Picture)
+        myds.DeletePicture(Album, Picture)
         ShowPictures()
     End Sub
 End Class

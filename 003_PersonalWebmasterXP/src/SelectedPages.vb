@@ -8,7 +8,7 @@ Imports SteepValley.Windows.Forms.ThemedControls
 Public Class SelectedPages
     Inherits System.Windows.Forms.Form
     Private mfrm As MainForm
-    Private myds As MyXmlClass = MyXmlClass.CreatInstance()
+    Private myds As MyXmlClass = MyXmlClass.CreateInstance()
     Private xmlPage As New TblPages
     ''' <summary>
     ''' Strings come from the main form's resources and the template view's resources, not from this

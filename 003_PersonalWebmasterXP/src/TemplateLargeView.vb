@@ -1,7 +1,7 @@
 Public Class TemplateLargeView
 
     Public WithEvents listener As SteepValley.Windows.Forms.ThemedControls.ThemeListener = New SteepValley.Windows.Forms.ThemedControls.ThemeListener(Me)
-    Private myds As MyXmlClass = MyXmlClass.CreatInstance()
+    Private myds As MyXmlClass = MyXmlClass.CreateInstance()
     Private templatePath As String
     Private frmtemplate As frmTemplateSelection
 

@@ -55,7 +55,7 @@ Partial Public Class Upload
     Private Sub UploadSite(ByVal settings As Object)
         Dim values() As String = CType(settings, String())
         Dim remote As String = values(4).TrimEnd("/"c)
-        Dim myds As MyXmlClass = MyXmlClass.CreatInstance()
+        Dim myds As MyXmlClass = MyXmlClass.CreateInstance()
         Try
             Report("Connecting to " & values(0) & " ...")
             If Not IsNumeric(values(3)) OrElse Not ftpBar.Connect(values(0), values(1), values(2), CInt(values(3))) Then

@@ -31,7 +31,7 @@ Public Class ctlPageView
         End Get
         Set(ByVal value As String)
             page = value
-            Dim myds As MyXmlClass = MyXmlClass.CreatInstance()
+            Dim myds As MyXmlClass = MyXmlClass.CreateInstance()
             Dim table As String = value, name As String = value, image As String = Nothing
             Select Case value
                 Case "Home"

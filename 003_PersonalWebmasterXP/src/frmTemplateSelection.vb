@@ -10,7 +10,7 @@ Public Class frmTemplateSelection
         ' Captions are read from TemplateLargeView's resources, not this form's, so the
         ' TemplateSelection keys must exist there.
         Resources = New System.Resources.ResourceManager(GetType(TemplateLargeView))
-        myds = MyXmlClass.CreatInstance()
+        myds = MyXmlClass.CreateInstance()
         'This call is required by the Windows Form Designer.
         InitializeComponent()
 

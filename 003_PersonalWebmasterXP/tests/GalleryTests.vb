@@ -46,7 +46,7 @@ Public Class GalleryTests
                         page.txtAlbum.Text = "Friends"
                         page.btnRenameAlbum.PerformClick()
                         Assert.Equal(New String() {"Holiday", "Friends"}, page.lstAlbums.Items.Cast(Of String)().ToArray())
-                        Dim myds As MyXmlClass = MyXmlClass.CreatInstance()
+                        Dim myds As MyXmlClass = MyXmlClass.CreateInstance()
                         Assert.Equal(PhotoGallery.Shown, myds.GetAlbumStatus("Friends"))
                         Raise(page.chkShowAlbum, "OnClick", EventArgs.Empty)
                         Assert.False(page.chkShowAlbum.Checked)
@@ -111,7 +111,7 @@ Public Class GalleryTests
                         Dim main As MainForm = Start()
                         Dim page As PhotoGallery = Gallery(main)
                         Assert.Equal(New String() {"Holiday", "Kept"}, page.lstAlbums.Items.Cast(Of String)().ToArray())
-                        Dim myds As MyXmlClass = MyXmlClass.CreatInstance()
+                        Dim myds As MyXmlClass = MyXmlClass.CreateInstance()
                         Assert.Equal("8", myds.GetAlbumID("Kept"))
                         myds.AddAlbum("Next", PhotoGallery.Shown)
                         Assert.Equal("9", myds.GetAlbumID("Next"))

@@ -96,7 +96,7 @@ Public Class PagesTests
                         Assert.Equal(New Size(250, 180), Shown(Of ctlPageImage)(main).PictureBox1.Image.Size)
 
                         Dim before As Color = page.BackColor
-                        WithDialogs(Sub() main.mnuHotStead.PerformClick(), Sub(dialog) ClickButton(dialog, "No"))
+                        WithDialogs(Sub() main.mnuHomeStead.PerformClick(), Sub(dialog) ClickButton(dialog, "No"))
                         Assert.NotEqual(before, page.BackColor)
                         main.Close()
                     End Sub)

@@ -41,7 +41,7 @@ Public Class RulesTests
         pages.SaveRecord("Services", "Leistungen", "UNSELECTED")
 
         ' The typed DataSet reads back what the SQL wrote.
-        Dim myds As MyXmlClass = MyXmlClass.CreatInstance()
+        Dim myds As MyXmlClass = MyXmlClass.CreateInstance()
         myds.LoadXml()
         Assert.Equal("Leistungen", myds.GetPageName("Services"))
         Assert.Equal("Metallic", myds.GetUserTheme())

@@ -85,7 +85,7 @@ Public Class UploadTests
                         Reset()
                         Dim main As MainForm = Start()
                         Dim upload As Upload = Page(main)
-                        WithDialogs(Sub() main.mnuMetalic.PerformClick(), Sub(dialog) ClickButton(dialog, "No"))
+                        WithDialogs(Sub() main.mnuMetallic.PerformClick(), Sub(dialog) ClickButton(dialog, "No"))
                         Assert.Equal(Color.FromArgb(130, 135, 155), upload.ftpBar.ForeColor)
                         Fill(upload, "pass", "/")
                         upload.btnUpload.PerformClick()
