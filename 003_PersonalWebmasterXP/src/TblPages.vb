@@ -68,7 +68,7 @@ Public Class TblPages
         cn.Open()
         cm.CommandText = "Select * From Pages where Name = '" & Name & "' "
         cm.Connection = cn
-        Dim Dr As XmlDbDataReader = CType(cm.ExecuteReader, XmlDbDataReader)
+        Dim Dr As XmlDbDataReader = cm.ExecuteReader
         Dim Dn As Boolean = False
         While Dr.Read
             If Name = Dr.Item("Name") Then
@@ -104,7 +104,7 @@ Public Class TblPages
                 cm.CommandText = "Select " & ColName & " From " & TblName & " Where " & Where
             End If
             cm.Connection = cn
-            Dim Dr As XmlDbDataReader = CType(cm.ExecuteReader, XmlDbDataReader)
+            Dim Dr As XmlDbDataReader = cm.ExecuteReader
             Dim ReturnValue As String
             While Dr.Read
                 ReturnValue = Dr.Item(ColName)
@@ -152,7 +152,7 @@ Public Class TblPages
             cn.Open()
             cm.CommandText = "Select Width, Height From " & ImageFor
             cm.Connection = cn
-            Dim Dr As XmlDbDataReader = CType(cm.ExecuteReader, XmlDbDataReader)
+            Dim Dr As XmlDbDataReader = cm.ExecuteReader
             ' Bounds of 1 give indexes 0..1 in each dimension, so the array holds 4 elements.
             Dim Value(1, 1) As Integer
             While Dr.Read

@@ -37,18 +37,18 @@ Public Class TemplateLargeView
             End If
         End If
 
-        Dim tmp, category, tName As String
+        Dim tmp, fileName, tName As String
         Dim tmps(), tmps2() As String
         ' Example: "...\templates\Business\Blue.jpg" gives category folder "Business" and template
         ' name "Blue". The path needs at least two segments, or the index below is out of range.
         tmp = templatePath
-        tmps = tmp.Split(CType("\", Char))
-        category = tmps(tmps.Length - 1)
+        tmps = tmp.Split("\"c)
+        fileName = tmps(tmps.Length - 1)
 
-        tName = category
+        tName = fileName
 
         ' Only the text before the first dot is kept, so "Blue.v2.jpg" also yields "Blue".
-        tmps2 = tName.Split(CType(".", Char))
+        tmps2 = tName.Split("."c)
 
         ' Row 0 of ApplicationParameters must already exist. The settings are written before the
         ' copy, so they keep the new template even if the copy throws.

@@ -59,21 +59,21 @@ Public Class frmTemplateSelection
     Private categorypath As String
     Private Sub GetCategories()
         Dim categories() As String = Directory.GetDirectories(Application.StartupPath & "\images\templates\")
-        Dim lvi As SteepValley.Windows.Forms.XPListViewItem, x() As String, z As String
-        For Each z In categories
+        Dim lvi As SteepValley.Windows.Forms.XPListViewItem, segments() As String, folder As String
+        For Each folder In categories
             ' The last path segment is the folder name, e.g. "...\images\templates\Sports" gives
             ' "Sports".
-            x = z.Split(New Char() {"\"c, "/"c})
+            segments = folder.Split(New Char() {"\"c, "/"c})
             lvi = New SteepValley.Windows.Forms.XPListViewItem
-            Dim cat As String = x(x.Length - 1)
+            Dim cat As String = segments(segments.Length - 1)
             If MainForm.CultureID = "de" Then
                 lvi.Text = GetCategoryGermanName(cat)
             Else
-                lvi.Text = x(x.Length - 1)
+                lvi.Text = segments(segments.Length - 1)
             End If
             ' The Tag always holds the folder name, even when the Text is German, because
             ' ShowTemplates builds the folder path from the Tag.
-            lvi.Tag = x(x.Length - 1)
+            lvi.Tag = segments(segments.Length - 1)
             lvi.ImageIndex = 1
             XpListViewPanel1.XpListView1.Items.Add(lvi)
         Next

@@ -270,7 +270,7 @@ Partial Public Class MainForm
         ' visible one. Hidden controls stay in XpOutlookPane2.Controls. The same loop opens every
         ' page handler in this form.
         For Each contrl As Control In Me.XpOutlookPane2.Controls
-            If contrl IsNot CType(Me.XpOutlookPane2.CaptionControl, Control) Then
+            If contrl IsNot Me.XpOutlookPane2.CaptionControl Then
                 contrl.Hide()
             End If
         Next
@@ -291,7 +291,7 @@ Partial Public Class MainForm
 
 
         For Each contrl As Control In Me.XpOutlookPane2.Controls
-            If contrl IsNot CType(Me.XpOutlookPane2.CaptionControl, Control) Then
+            If contrl IsNot Me.XpOutlookPane2.CaptionControl Then
                 contrl.Hide()
             End If
         Next
@@ -313,7 +313,7 @@ Partial Public Class MainForm
     Private Sub xpTaskBoxUpload_Expanded(ByVal sender As Object, ByVal e As System.EventArgs)
         MainForm.UserRegFTPServer = "localhost"
         For Each contrl As Control In Me.XpOutlookPane2.Controls
-            If contrl IsNot CType(Me.XpOutlookPane2.CaptionControl, Control) Then
+            If contrl IsNot Me.XpOutlookPane2.CaptionControl Then
                 contrl.Hide()
             End If
         Next
@@ -410,7 +410,7 @@ Partial Public Class MainForm
     ''' </summary>
     Public Sub lnkHomeView_Click(ByVal sender As Object, ByVal e As EventArgs)
         For Each contrl As Control In Me.XpOutlookPane2.Controls
-            If contrl IsNot CType(Me.XpOutlookPane2.CaptionControl, Control) Then
+            If contrl IsNot Me.XpOutlookPane2.CaptionControl Then
                 contrl.Hide()
             End If
         Next
@@ -426,7 +426,7 @@ Partial Public Class MainForm
     End Sub
     Private Sub lnkHomeContents_Click(ByVal sender As Object, ByVal e As EventArgs) Handles lnkHomeContents.Click, lnkHomeContents.LinkClicked
         For Each contrl As Control In Me.XpOutlookPane2.Controls
-            If contrl IsNot CType(Me.XpOutlookPane2.CaptionControl, Control) Then
+            If contrl IsNot Me.XpOutlookPane2.CaptionControl Then
                 contrl.Hide()
             End If
         Next
@@ -444,7 +444,7 @@ Partial Public Class MainForm
     End Sub
     Private Sub lnkHomeImage_Click(ByVal sender As Object, ByVal e As EventArgs)
         For Each contrl As Control In Me.XpOutlookPane2.Controls
-            If contrl IsNot CType(Me.XpOutlookPane2.CaptionControl, Control) Then
+            If contrl IsNot Me.XpOutlookPane2.CaptionControl Then
                 contrl.Hide()
             End If
         Next
@@ -468,7 +468,7 @@ Partial Public Class MainForm
 #Region " Service Page Functions"
     Private Sub lnkServiceView_Click(ByVal sender As Object, ByVal e As EventArgs) Handles lnkServiceView.Click, lnkServiceView.LinkClicked
         For Each contrl As Control In Me.XpOutlookPane2.Controls
-            If contrl IsNot CType(Me.XpOutlookPane2.CaptionControl, Control) Then
+            If contrl IsNot Me.XpOutlookPane2.CaptionControl Then
                 contrl.Hide()
             End If
         Next
@@ -484,7 +484,7 @@ Partial Public Class MainForm
     End Sub
     Private Sub lnkServiceContents_Click(ByVal sender As Object, ByVal e As EventArgs) Handles lnkServiceContents.Click, lnkServiceContents.LinkClicked
         For Each contrl As Control In Me.XpOutlookPane2.Controls
-            If contrl IsNot CType(Me.XpOutlookPane2.CaptionControl, Control) Then
+            If contrl IsNot Me.XpOutlookPane2.CaptionControl Then
                 contrl.Hide()
             End If
         Next
@@ -498,7 +498,7 @@ Partial Public Class MainForm
     End Sub
     Private Sub lnkServiceImage_Click(ByVal sender As Object, ByVal e As EventArgs) Handles lnkServiceImage.Click, lnkServiceImage.LinkClicked
         For Each contrl As Control In Me.XpOutlookPane2.Controls
-            If contrl IsNot CType(Me.XpOutlookPane2.CaptionControl, Control) Then
+            If contrl IsNot Me.XpOutlookPane2.CaptionControl Then
                 contrl.Hide()
             End If
         Next
@@ -517,7 +517,7 @@ Partial Public Class MainForm
 
 
         For Each contrl As Control In Me.XpOutlookPane2.Controls
-            If contrl IsNot CType(Me.XpOutlookPane2.CaptionControl, Control) Then
+            If contrl IsNot Me.XpOutlookPane2.CaptionControl Then
                 contrl.Hide()
             End If
         Next
@@ -534,7 +534,7 @@ Partial Public Class MainForm
     End Sub
     Private Sub lnkGuestBookContents_Click(ByVal sender As Object, ByVal e As EventArgs) Handles lnkGuestBookContents.Click, lnkGuestBookContents.LinkClicked
         For Each contrl As Control In Me.XpOutlookPane2.Controls
-            If contrl IsNot CType(Me.XpOutlookPane2.CaptionControl, Control) Then
+            If contrl IsNot Me.XpOutlookPane2.CaptionControl Then
                 contrl.Hide()
             End If
         Next
@@ -555,7 +555,7 @@ Partial Public Class MainForm
     ''' </summary>
     Private Sub lnkAboutUsView_Click(ByVal sender As Object, ByVal e As EventArgs) Handles lnkAboutView.Click, lnkAboutView.LinkClicked, XpTaskBoxAboutUs.Expanded
         For Each contrl As Control In Me.XpOutlookPane2.Controls
-            If contrl IsNot CType(Me.XpOutlookPane2.CaptionControl, Control) Then
+            If contrl IsNot Me.XpOutlookPane2.CaptionControl Then
                 contrl.Hide()
             End If
         Next
@@ -571,7 +571,7 @@ Partial Public Class MainForm
     End Sub
     Private Sub lnkAboutUsContents_Click(ByVal sender As Object, ByVal e As EventArgs) Handles lnkAboutContents.Click, lnkAboutContents.LinkClicked
         For Each contrl As Control In Me.XpOutlookPane2.Controls
-            If contrl IsNot CType(Me.XpOutlookPane2.CaptionControl, Control) Then
+            If contrl IsNot Me.XpOutlookPane2.CaptionControl Then
                 contrl.Hide()
             End If
         Next
@@ -585,7 +585,7 @@ Partial Public Class MainForm
     End Sub
     Private Sub lnkAboutUsImage_Click(ByVal sender As Object, ByVal e As EventArgs) Handles lnkAboutImage.Click, lnkAboutImage.LinkClicked
         For Each contrl As Control In Me.XpOutlookPane2.Controls
-            If contrl IsNot CType(Me.XpOutlookPane2.CaptionControl, Control) Then
+            If contrl IsNot Me.XpOutlookPane2.CaptionControl Then
                 contrl.Hide()
             End If
         Next
@@ -602,7 +602,7 @@ Partial Public Class MainForm
 #Region "ContactUs Page Functions"
     Private Sub lnkContactUsView_Click(ByVal sender As Object, ByVal e As EventArgs) Handles lnkContactView.Click, lnkContactView.LinkClicked
         For Each contrl As Control In Me.XpOutlookPane2.Controls
-            If contrl IsNot CType(Me.XpOutlookPane2.CaptionControl, Control) Then
+            If contrl IsNot Me.XpOutlookPane2.CaptionControl Then
                 contrl.Hide()
             End If
         Next
@@ -619,7 +619,7 @@ Partial Public Class MainForm
     End Sub
     Private Sub lnkContactUsContents_Click(ByVal sender As Object, ByVal e As EventArgs) Handles lnkContactContents.Click, lnkContactContents.LinkClicked
         For Each contrl As Control In Me.XpOutlookPane2.Controls
-            If contrl IsNot CType(Me.XpOutlookPane2.CaptionControl, Control) Then
+            If contrl IsNot Me.XpOutlookPane2.CaptionControl Then
                 contrl.Hide()
             End If
         Next
