@@ -1,5 +1,5 @@
 #!/bin/bash
-# Builds and starts the program (003) from its output folder under Mono, with what it needs around it:
+# Builds and starts the program (PersonalWebmasterXP) from its output folder under Mono, with what it needs around it:
 # a plain HTTP server on 127.0.0.1:8080 (App.config's TestDomain and PurchaseSite), an FTP server for the
 # upload page on 127.0.0.1:2121 (user "user", password "pass", a new writable folder), the registration
 # server's stand-in on 127.0.0.1:8000 and the download FTP server it names (127.0.0.1:2122, read only).
@@ -7,7 +7,7 @@ set -e
 cd "$(dirname "$0")"
 export MONO_IOMAP=all
 bash build.sh
-out="$PWD/003_PersonalWebmasterXP/src/bin/Debug"
+out="$PWD/PersonalWebmasterXP/src/bin/Debug"
 web=$(mktemp -d)
 echo "<html><body>Connection test page</body></html>" > "$web/index.html"
 /usr/bin/python3 -m http.server 8080 --bind 127.0.0.1 --protocol HTTP/1.1 -d "$web" >/dev/null 2>&1 & http=$!

@@ -1,5 +1,5 @@
 // Stand-in for the EnterpriseDT.Net.Ftp client library (not served by any registry).
-// Only the members FtpProgressBar (001) and FtpUtility (003) call; the FTP work is handed on to FluentFTP.
+// Only the members FtpProgressBar and FtpUtility (PersonalWebmasterXP) call; the FTP work is handed on to FluentFTP.
 using System;
 using System.Collections.Generic;
 using FluentFTP;

@@ -1,5 +1,5 @@
 // Stand-in for the SteepValley XP controls library (SteepValley.Windows.Forms and its ThemedControls),
-// which no registry serves: only the controls and members 003 uses, drawn plainly with the theme's colours.
+// which no registry serves: only the controls and members PersonalWebmasterXP uses, drawn plainly with the theme's colours.
 using System;
 using System.ComponentModel;
 using System.Drawing;

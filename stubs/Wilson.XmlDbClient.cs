@@ -1,4 +1,4 @@
-// Stand-in for the Wilson XmlDbClient provider (not served by any registry): runs the simple SQL that 003's
+// Stand-in for the Wilson XmlDbClient provider (not served by any registry): runs the simple SQL that PersonalWebmasterXP's
 // TblPages sends (SELECT, INSERT, UPDATE on one table, with a DataTable.Select filter, values given in the text
 // or as @name parameters) against an XML file through System.Data, writing changes back to the file.
 using System;

@@ -3,7 +3,7 @@ Imports SteepValley.Windows.Forms.ThemedControls
 
 ''' <summary>
 ''' The upload page: uploads the site, the chosen template's folder and the program's Data folder,
-''' into a folder of an FTP server on a background thread, with 001's FtpProgressBar showing progress.
+''' into a folder of an FTP server on a background thread, with the FtpProgressBar showing progress.
 ''' </summary>
 Partial Public Class Upload
     Private uploadThread As Thread
